@@ -4,6 +4,7 @@ Imports System.ComponentModel
 Imports System.Threading.Thread
 Imports System
 Public Class frmSchedulerNewTrigger
+    Shared qFunctions As New qlib.QClass
     Private strTriggerType As String
     Public STRConnectionString As String
     Private STRScheduleTrigger_ID As String
