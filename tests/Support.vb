@@ -1,0 +1,121 @@
+Imports System.Data.SqlClient
+Imports System.Reflection
+
+''' <summary>
+''' What the tests share: the program's own settings and forms, the two databases behind the
+''' SQL Server stand-in, and an answer to every modal box so that none hangs the run.
+''' </summary>
+Public Module Support
+    Public ReadOnly Property ServerDB As String
+        Get
+            Return ScheduledSMS.My.MySettings.Default.ConnectionString
+        End Get
+    End Property
+
+    Public ReadOnly Property LocalDB As String
+        Get
+            Return ScheduledSMS.My.MySettings.Default.ConnectionStringLocalDB
+        End Get
+    End Property
+
+    ''' <summary>Runs SQL whose values are @p0, @p1 ... in order.</summary>
+    Public Function Exec(ByVal cs As String, ByVal sql As String, ByVal ParamArray values() As Object) As Integer
+        Using conn As New SqlConnection(cs), cmd As New SqlCommand(sql, conn)
+            For i As Integer = 0 To values.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i.ToString, If(values(i), DBNull.Value))
+            Next
+            conn.Open()
+            Return cmd.ExecuteNonQuery()
+        End Using
+    End Function
+
+    Public Function Rows(ByVal cs As String, ByVal sql As String, ByVal ParamArray values() As Object) As DataTable
+        Using conn As New SqlConnection(cs), cmd As New SqlCommand(sql, conn)
+            For i As Integer = 0 To values.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i.ToString, If(values(i), DBNull.Value))
+            Next
+            Dim table As New DataTable
+            Using adapter As New SqlDataAdapter(cmd)
+                adapter.Fill(table)
+            End Using
+            Return table
+        End Using
+    End Function
+
+    Public Function Scalar(ByVal cs As String, ByVal sql As String, ByVal ParamArray values() As Object) As Object
+        Dim table As DataTable = Rows(cs, sql, values)
+        Return If(table.Rows.Count = 0, Nothing, table.Rows(0)(0))
+    End Function
+
+    ''' <summary>Calls a form's event handler as its control would.</summary>
+    Public Sub Raise(ByVal target As Object, ByVal handler As String, Optional ByVal e As EventArgs = Nothing)
+        Dim method As MethodInfo = target.GetType.GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
+        Try
+            method.Invoke(target, New Object() {Nothing, If(e, EventArgs.Empty)})
+        Catch ex As TargetInvocationException
+            Throw ex.InnerException
+        End Try
+    End Sub
+
+    Public Function CallPrivate(ByVal target As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
+        Dim method As MethodInfo = target.GetType.GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Static)
+        Try
+            Return method.Invoke(target, args)
+        Catch ex As TargetInvocationException
+            Throw ex.InnerException
+        End Try
+    End Function
+
+    Private mainWindow As ScheduledSMS.mdiForm
+
+    ''' <summary>The main window as the program starts it: both connection dialogs are answered OK.</summary>
+    Public Function MainForm() As ScheduledSMS.mdiForm
+        If mainWindow Is Nothing Then
+            mainWindow = ScheduledSMS.My.MyProject.Forms.mdiForm
+            Using closer As New ModalAnswer(Function(f) DialogResult.OK)
+                mainWindow.Show()
+            End Using
+        End If
+        Return mainWindow
+    End Function
+
+    ''' <summary>Opens a form from the menu's LoadForm, as an MDI child of the main window.</summary>
+    Public Function OpenForm(Of T As Form)(ByVal name As String) As T
+        Dim main As ScheduledSMS.mdiForm = MainForm()
+        For Each child In main.MdiChildren
+            child.Close()
+        Next
+        ScheduledSMS.LoadForm(main, name)
+        Return main.MdiChildren.OfType(Of T).Single
+    End Function
+End Module
+
+''' <summary>
+''' While it lives, every modal form that opens is answered at once: its text is kept and the
+''' answer function chooses the result (it may set the dialog's controls first).
+''' </summary>
+Public Class ModalAnswer
+    Implements IDisposable
+
+    Public ReadOnly Texts As New List(Of String)
+    Private ReadOnly answer As Func(Of Form, DialogResult)
+    Private WithEvents timer As New Timer With {.Interval = 50}
+
+    Public Sub New(Optional ByVal answer As Func(Of Form, DialogResult) = Nothing)
+        Me.answer = If(answer, Function(f) DialogResult.Cancel)
+        timer.Start()
+    End Sub
+
+    Private Sub timer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles timer.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+            If Not f.Modal Then Continue For
+            Dim field As FieldInfo = f.GetType.GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+            Texts.Add(If(field IsNot Nothing, CStr(field.GetValue(f)), f.Text))
+            f.DialogResult = answer(f)
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        timer.Dispose()
+    End Sub
+End Class
