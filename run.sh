@@ -54,6 +54,7 @@ case "${1:-}" in
   test)
     start_services
     dotnet build tests -v q -nologo >/dev/null
+    rm -rf "$HOME/.local/share/Mono development team/ScheduledSMS.Tests_"*
     runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
     set +e
     xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests/bin/Debug/net48/ScheduledSMS.Tests.dll \

@@ -143,6 +143,11 @@ Partial Public Class frmScheduledSMS
         dgReminders.CurrentRow.Cells("NextRunTime").Value = Now.ToString("yyyy-MM-dd hh:mm ")
     End Sub
 
+    Private Sub chkRemoteAccess_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkRemoteAccess.CheckedChanged
+        ' The Cars and GPSUser copies read the server views while this is ticked.
+        mdiForm.GlobalVariables.LOGRemoteAccess = chkRemoteAccess.Checked
+    End Sub
+
     Private Sub lblSystemMessage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblSystemMessage.Click
         lblSystemMessage.Text = ""
     End Sub

@@ -12,8 +12,8 @@ Public Module Fleet
         Exec(ServerDB, "DELETE FROM Messages; DELETE FROM Cars; DELETE FROM GPSUser; DELETE FROM LandMark")
         Exec(ServerDB, "SET IDENTITY_INSERT GPSUser ON " &
              "INSERT INTO GPSUser (id, UserName, PhoneNumber, ValidFrom, Phone_Network, PhoneNetwork) VALUES " &
-             "(1, 'ABC Taxi', '+639171234567', @p0, 1, 'Globe'), (2, 'Metro Cabs', '+639281234567', @p0, 2, 'Smart'), " &
-             "(3, 'Juan Dela Cruz', '+639991234567', @p0, NULL, NULL) " &
+             "(1, 'ABCTaxi', '+639171234567', @p0, 1, 'Globe'), (2, 'MetroCabs', '+639281234567', @p0, 2, 'Smart'), " &
+             "(3, 'JuanDelaCruz', '+639991234567', @p0, NULL, NULL) " &
              "SET IDENTITY_INSERT GPSUser OFF", New Date(2026, 1, 1))
         Dim digit As String = If(CodedDigit() = "", "1", CodedDigit())
         AddCar("ABC12" & digit, "Vios", 1, Now.AddMinutes(-30), GarageLat + 0.0004, GarageLon, 0, 0, 0)

@@ -1,5 +1,6 @@
 Imports System.Data.SqlClient
 Imports System.Reflection
+Imports ScheduledSMS
 
 ''' <summary>
 ''' What the tests share: the program's own settings and forms, the two databases behind the
@@ -8,13 +9,13 @@ Imports System.Reflection
 Public Module Support
     Public ReadOnly Property ServerDB As String
         Get
-            Return ScheduledSMS.My.MySettings.Default.ConnectionString
+            Return Global.ScheduledSMS.My.MySettings.Default.ConnectionString
         End Get
     End Property
 
     Public ReadOnly Property LocalDB As String
         Get
-            Return ScheduledSMS.My.MySettings.Default.ConnectionStringLocalDB
+            Return Global.ScheduledSMS.My.MySettings.Default.ConnectionStringLocalDB
         End Get
     End Property
 
@@ -71,8 +72,11 @@ Public Module Support
     ''' <summary>The main window as the program starts it: both connection dialogs are answered OK.</summary>
     Public Function MainForm() As ScheduledSMS.mdiForm
         If mainWindow Is Nothing Then
-            mainWindow = ScheduledSMS.My.MyProject.Forms.mdiForm
-            Using closer As New ModalAnswer(Function(f) DialogResult.OK)
+            mainWindow = Global.ScheduledSMS.My.MyProject.Forms.mdiForm
+            Using closer As New ModalAnswer(Function(f)
+                                                CType(f, frmConnectionString).OK_Button.PerformClick()
+                                                Return DialogResult.OK
+                                            End Function)
                 mainWindow.Show()
             End Using
         End If

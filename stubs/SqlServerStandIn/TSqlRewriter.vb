@@ -441,14 +441,12 @@ Public Class TSqlRewriter
         Dim limits As New Dictionary(Of Integer, String)
         Dim isInsert As Boolean = toks(0).IsWord("INSERT")
         Dim isUpdate As Boolean = toks(0).IsWord("UPDATE")
-        Dim inValues As Boolean = False
         Dim inSet As Boolean = False
         Dim i As Integer = 0
         While i < toks.Count
             Dim t As Tok = toks(i)
             Dim nextTok As Tok = If(i + 1 < toks.Count, toks(i + 1), Nothing)
             Dim text As String = t.Text
-            If isInsert AndAlso t.IsWord("VALUES") Then inValues = True
             If isUpdate AndAlso depth = 0 AndAlso t.IsWord("SET") Then inSet = True
             If isUpdate AndAlso depth = 0 AndAlso t.IsWord("WHERE", "FROM") Then inSet = False
             Select Case t.Kind
@@ -463,7 +461,8 @@ Public Class TSqlRewriter
                     text = "$" & index.ToString
                 Case TokKind.Str
                     ' A literal stored into a column converts as SQL Server converts it ('' is 0 or 1900-01-01).
-                    If inValues OrElse (inSet AndAlso i > 0 AndAlso toks(i - 1).IsOp("=")) Then text &= "::text"
+                    Dim afterComparison As Boolean = i > 0 AndAlso (toks(i - 1).IsWord("LIKE") OrElse (toks(i - 1).Kind = TokKind.Op AndAlso "=<>!".Contains(toks(i - 1).Text(0))))
+                    If (isInsert AndAlso Not afterComparison) OrElse (inSet AndAlso i > 0 AndAlso toks(i - 1).IsOp("=")) Then text &= "::text"
                 Case TokKind.Word
                     If t.IsWord("LIKE") Then text = "ILIKE"
                     If t.IsWord("TOP") AndAlso nextTok IsNot Nothing AndAlso i > 0 AndAlso toks(i - 1).IsWord("SELECT", "DISTINCT") Then

@@ -114,6 +114,7 @@ Public Class TdsSession
         Try
             backend = New PgBackend(catalog, False)
         Catch ex As PostgresException
+            If Environment.GetEnvironmentVariable("STANDIN_TRACE") IsNot Nothing Then Console.WriteLine("ERROR " & ex.MessageText)
             WriteError(4060, "Cannot open database """ & catalog & """ requested by the login. The login failed.")
             WriteDone(&HFD, 2, 0)
             Return
@@ -172,6 +173,7 @@ Public Class TdsSession
             action()
             If Not inProcedure Then WriteDone(&HFD, 0, 0)
         Catch ex As PostgresException
+            If Environment.GetEnvironmentVariable("STANDIN_TRACE") IsNot Nothing Then Console.WriteLine("ERROR " & ex.MessageText)
             WriteError(If(ex.SqlState = "42P01", 208, 50000), If(ex.SqlState = "42P01", "Invalid object name " & ex.MessageText.Replace("relation ", "").Replace(" does not exist", "") & ".", ex.MessageText))
             WriteDone(If(inProcedure, &HFF, &HFD), 2, 0)
         Catch ex As TSqlException
