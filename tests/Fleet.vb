@@ -18,7 +18,7 @@ Public Module Fleet
         Dim digit As String = If(CodedDigit() = "", "1", CodedDigit())
         AddCar("ABC12" & digit, "Vios", 1, Now.AddMinutes(-30), GarageLat + 0.0004, GarageLon, 0, 0, 0)
         AddCar("ABC13" & digit, "Vios", 1, Now.AddMinutes(-20), GarageLat + 0.03, GarageLon + 0.03, 45, 1, 1)
-        AddCar("ABC148", "Vios", 1, Now.AddMinutes(-10), GarageLat, GarageLon, 0, 0, 0)
+        AddCar("ABC14X", "Vios", 1, Now.AddMinutes(-10), GarageLat, GarageLon, 0, 0, 0)
         AddCar("ABC150", "Vios", 1, Now.AddHours(-30), GarageLat, GarageLon, 0, 0, 0)
         AddCar("XYZ98" & digit, "Innova", 2, Now.AddMinutes(-15), GarageLat, GarageLon, 0, 0, 0)
         Exec(ServerDB, "INSERT INTO LandMark (LongName, Latitude, Longitude) VALUES ('Ayala Triangle', @p0, @p1), ('Rizal Park', 14.5831, 120.9794)", GarageLat + 0.0013, GarageLon)
