@@ -140,7 +140,7 @@ Partial Public Class frmScheduledSMS
 
     Private Sub btnSendSMSNow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSendSMSNow.Click
         ' Setting the next run time to now makes the current reminder due at once.
-        dgReminders.CurrentRow.Cells("NextRunTime").Value = Now.ToString("yyyy-MM-dd hh:mm ")
+        dgReminders.CurrentRow.Cells("NextRunTime").Value = Now.ToString("yyyy-MM-dd HH:mm ")
     End Sub
 
     Private Sub chkRemoteAccess_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkRemoteAccess.CheckedChanged

@@ -174,7 +174,7 @@ Public Class TdsSession
             If Not inProcedure Then WriteDone(&HFD, 0, 0)
         Catch ex As PostgresException
             If Environment.GetEnvironmentVariable("STANDIN_TRACE") IsNot Nothing Then Console.WriteLine("ERROR " & ex.MessageText)
-            WriteError(If(ex.SqlState = "42P01", 208, 50000), If(ex.SqlState = "42P01", "Invalid object name " & ex.MessageText.Replace("relation ", "").Replace(" does not exist", "") & ".", ex.MessageText))
+            WriteError(If(ex.SqlState = "42P01", 208, 50000), If(ex.SqlState = "42P01", "Invalid object name " & ex.MessageText.Replace("relation ", "").Replace(" does not exist", "").Replace("""", "'") & ".", ex.MessageText))
             WriteDone(If(inProcedure, &HFF, &HFD), 2, 0)
         Catch ex As TSqlException
             WriteError(ex.Number, ex.Message)
