@@ -36,7 +36,7 @@ Public Class ScheduledSMSFormTests
 
     <Fact>
     Public Sub LoadCopiesCarsAndUsersAndListsReminders()
-        Exec(LocalDB, "DELETE FROM Cars; DELETE FROM GPSUser")
+        Exec(LocalDB, "IF OBJECT_ID('dbo.Cars', 'U') IS NOT NULL DROP TABLE dbo.Cars; DELETE FROM GPSUser")
         Dim id As Integer = AddReminder(1, "+639171234567", "MESSAGE", "hello", Now.AddHours(2), 30)
         Dim form As frmScheduledSMS = OpenReminders()
 

@@ -20,27 +20,27 @@ Public Module Support
     End Property
 
     ''' <summary>Runs SQL whose values are @p0, @p1 ... in order.</summary>
+    Private Function Command(ByVal cs As String, ByVal sql As String, ByVal values() As Object) As SqlCommand
+        Dim cmd As New SqlCommand(sql, New SqlConnection(cs))
+        For i As Integer = 0 To values.Length - 1
+            cmd.Parameters.AddWithValue("@p" & i.ToString, If(values(i), DBNull.Value))
+        Next
+        Return cmd
+    End Function
+
     Public Function Exec(ByVal cs As String, ByVal sql As String, ByVal ParamArray values() As Object) As Integer
-        Using conn As New SqlConnection(cs), cmd As New SqlCommand(sql, conn)
-            For i As Integer = 0 To values.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i.ToString, If(values(i), DBNull.Value))
-            Next
+        Using cmd As SqlCommand = Command(cs, sql, values), conn As SqlConnection = cmd.Connection
             conn.Open()
             Return cmd.ExecuteNonQuery()
         End Using
     End Function
 
     Public Function Rows(ByVal cs As String, ByVal sql As String, ByVal ParamArray values() As Object) As DataTable
-        Using conn As New SqlConnection(cs), cmd As New SqlCommand(sql, conn)
-            For i As Integer = 0 To values.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i.ToString, If(values(i), DBNull.Value))
-            Next
-            Dim table As New DataTable
-            Using adapter As New SqlDataAdapter(cmd)
-                adapter.Fill(table)
-            End Using
-            Return table
+        Dim table As New DataTable
+        Using cmd As SqlCommand = Command(cs, sql, values), adapter As New SqlDataAdapter(cmd)
+            adapter.Fill(table)
         End Using
+        Return table
     End Function
 
     Public Function Scalar(ByVal cs As String, ByVal sql As String, ByVal ParamArray values() As Object) As Object

@@ -1,5 +1,6 @@
 -- Local database (My.Settings.ConnectionStringLocalDB): the reminders, the phone prefixes, the
--- scheduler's tables, and the program's own copies of Cars and GPSUser.
+-- scheduler's tables, and the program's own copy of GPSUser, which the reminders list joins before
+-- the first copy (the program makes its Cars copy itself).
 CREATE TABLE [dbo].[ScheduledSMS](
     [ID] [int] IDENTITY(1,1) NOT NULL,
     [GPSUser_ID] [int] NULL,
@@ -65,61 +66,6 @@ BEGIN
     INSERT INTO Schedule (Name, Status, TriggersDescription) VALUES (@Name, @Status, @TriggersDescription)
     RETURN SCOPE_IDENTITY()
 END
-GO
-CREATE TABLE [dbo].[Cars](
-    [ID] [int] IDENTITY(1,1) NOT NULL,
-    [PhoneNumber] [nvarchar](13) NULL,
-    [Alias] [varchar](15) NULL,
-    [IMEI] [varchar](25) NULL,
-    [PlateNumber] [nvarchar](10) NULL,
-    [Garage] [nvarchar](15) NULL,
-    [Model] [nvarchar](20) NULL,
-    [OwnerCode] [smallint] NULL,
-    [GPSModel] [smallint] NULL,
-    [GPSPassword] [varchar](6) NULL,
-    [SMSLoadSchedule] [datetime] NULL,
-    [Awake] [bit] NULL,
-    [Interval] [smallint] NULL,
-    [CurrentInterval] [smallint] NULL,
-    [SpeedLimit] [tinyint] NULL,
-    [LastKnownLatLonDate] [datetime] NULL,
-    [LastKnownLatitude] [float] NOT NULL,
-    [LastKnownLongitude] [float] NOT NULL,
-    [LastKnownID] [int] NULL,
-    [ValidTo] [datetime] NULL,
-    [LastKnownStreet] [varchar](100) NULL,
-    [LastKnownBarangay] [varchar](60) NULL,
-    [LastKnownCity] [varchar](50) NULL,
-    [LastKnownStreetID] [int] NULL,
-    [LastKnownBarangayID] [int] NULL,
-    [LastKnownCityID] [int] NULL,
-    [LastKnownSpeed] [int] NULL,
-    [LastKnownAcc] [int] NULL,
-    [LastKnownPower] [int] NULL,
-    [LastKnownDoor] [int] NULL,
-    [Switch] [bit] NULL,
-    [UserType] [tinyint] NULL,
-    [GarageLatitude] [float] NULL,
-    [GarageLongitude] [float] NULL,
-    [CodingDay] [tinyint] NULL,
-    [CurrentKM] [int] NULL,
-    [GeoFenceStatus] [smallint] NULL,
-    [Immobilized] [tinyint] NULL,
-    [ReceivedBy] [varchar](13) NULL,
-    [LastKnownGeoCodeLocationDistance] [float] NULL,
-    [FixThreshold] [int] NULL,
-    [LastKnownGPSSignalDate] [datetime] NULL,
-    [LastKnownSentCommand] [varchar](15) NULL,
-    [LastKnownSentCommandDate] [datetime] NULL,
-    [LastKnownSentCommandSender] [varchar](20) NULL,
-    [LimitWhere] [bit] NULL,
-    [InstalledDate] [datetime] NULL,
-    [Grouping1] [varchar](20) NULL,
-    [DateModified] [datetime] NULL,
-    [DateCreated] [datetime] NULL,
-    [Agent] [varchar](20) NULL,
-    [DateDelivered] [datetime] NULL
-   ) ON [PRIMARY]
 GO
 CREATE TABLE [dbo].[GPSUser](
     [id] [int] IDENTITY(1,1) NOT NULL,
