@@ -16,13 +16,20 @@ mkdir -p .run
 as_postgres() { if [ "$(id -u)" = 0 ]; then runuser -u postgres -- "$@"; else "$@"; fi; }
 
 start_services() {
-  if [ ! -f .pgdata/PG_VERSION ]; then
-    mkdir -p .pgdata
-    [ "$(id -u)" = 0 ] && chown postgres .pgdata && chmod 700 .pgdata
-    as_postgres "$PGBIN/initdb" -D "$ROOT/.pgdata" -U standin --auth=trust >/dev/null
+  local data="$ROOT/.pgdata"
+  if [ ! -f "$data/PG_VERSION" ]; then
+    mkdir -p "$data"
+    if [ "$(id -u)" = 0 ]; then
+      chown postgres "$data" && chmod 700 "$data"
+      # A checkout the postgres user cannot reach keeps its cluster in a folder it can.
+      if ! runuser -u postgres -- test -w "$data"; then
+        data=/var/tmp/scheduledsms-pgdata && mkdir -p $data && chown postgres $data && chmod 700 $data
+      fi
+    fi
+    [ -f "$data/PG_VERSION" ] || as_postgres "$PGBIN/initdb" -D "$data" -U standin --auth=trust >/dev/null
   fi
   if ! "$PGBIN/pg_isready" -h 127.0.0.1 -p $PGPORT -q; then
-    as_postgres "$PGBIN/pg_ctl" -D "$ROOT/.pgdata" -w -l "$ROOT/.pgdata/server.log" \
+    as_postgres "$PGBIN/pg_ctl" -D "$data" -w -l "$data/server.log" \
       -o "-p $PGPORT -k /tmp -c listen_addresses=127.0.0.1" start >/dev/null
   fi
   dotnet build stubs/SqlServerStandIn -v q -nologo -o .run/standin >/dev/null

@@ -103,6 +103,7 @@ Public Class ModalAnswer
 
     Public ReadOnly Texts As New List(Of String)
     Private ReadOnly answer As Func(Of Form, DialogResult)
+    Private ReadOnly seen As New HashSet(Of Form)
     Private WithEvents timer As New Timer With {.Interval = 50}
 
     Public Sub New(Optional ByVal answer As Func(Of Form, DialogResult) = Nothing)
@@ -112,7 +113,8 @@ Public Class ModalAnswer
 
     Private Sub timer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles timer.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-            If Not f.Modal Then Continue For
+            ' A dialog is answered on the tick after the one that first sees it, once its Load has run.
+            If Not f.Modal OrElse seen.Add(f) Then Continue For
             Dim field As FieldInfo = f.GetType.GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
             Texts.Add(If(field IsNot Nothing, CStr(field.GetValue(f)), f.Text))
             f.DialogResult = answer(f)
