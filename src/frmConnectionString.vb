@@ -24,8 +24,6 @@ Public Class frmConnectionString
     End Sub
 
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
-        ' Assigned back unchanged: under Mono a setting never assigned is saved empty by the next Save.
-        StoredConnectionString = StoredConnectionString
         Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.Close()
     End Sub

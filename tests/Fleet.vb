@@ -9,6 +9,7 @@ Public Module Fleet
     End Function
 
     Public Sub Reset()
+        MainForm()
         Exec(ServerDB, "DELETE FROM Messages; DELETE FROM Cars; DELETE FROM GPSUser; DELETE FROM LandMark")
         Exec(ServerDB, "SET IDENTITY_INSERT GPSUser ON " &
              "INSERT INTO GPSUser (id, UserName, PhoneNumber, ValidFrom, Phone_Network, PhoneNetwork) VALUES " &

@@ -21,6 +21,17 @@ Namespace My
         End Sub
 #End Region
 
+        ''' <summary>
+        ''' Under Mono a setting still at its default value is saved empty, and Save reloads it so. Each
+        ''' value is assigned before saving, so that it is written as it stands.
+        ''' </summary>
+        Public Overrides Sub Save()
+            For Each setting As Global.System.Configuration.SettingsProperty In Me.Properties
+                If Me(setting.Name) IsNot Nothing Then Me(setting.Name) = Me(setting.Name)
+            Next
+            MyBase.Save()
+        End Sub
+
         Public Shared ReadOnly Property [Default]() As MySettings
             Get
                 If Not addedHandler Then
