@@ -65,7 +65,7 @@ case "${1:-}" in
     runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
     set +e
     xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests/bin/Debug/net48/ScheduledSMS.Tests.dll \
-      -parallel none -noshadow | tee .run/tests.log
+      -parallel none -noshadow 2>&1 | tee .run/tests.log
     status=${PIPESTATUS[0]}
     awk '/Total:/ { gsub(",", ""); for (i = 1; i < NF; i++) { if ($i == "Total:") t = $(i+1); if ($i == "Failed:") f = $(i+1); if ($i == "Errors:") e = $(i+1) } }
          END { print t - f - e " passed, " f + e " failed" }' .run/tests.log

@@ -3,6 +3,7 @@
 '   SqlServerStandIn [--port 14333] [--pg "Host=...;Port=...;Username=..."]
 '   SqlServerStandIn --exec CATALOG FILE.sql ...   runs T-SQL scripts (batches split on GO),
 '                                                  creating the catalog when it is missing
+' STANDIN_TRACE set in the environment prints each PostgreSQL statement and error.
 Imports System.Net
 Imports System.Net.Sockets
 Imports System.Threading

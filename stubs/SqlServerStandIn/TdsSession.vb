@@ -54,7 +54,8 @@ Public Class TdsSession
                 End Select
                 Flush()
             End While
-        Catch ex As IOException
+        Catch ex As Exception
+            ' The client has gone, or the connection can't go on: only this session ends.
         Finally
             If backend IsNot Nothing Then backend.Dispose()
             stream.Dispose()
@@ -176,8 +177,8 @@ Public Class TdsSession
             If Environment.GetEnvironmentVariable("STANDIN_TRACE") IsNot Nothing Then Console.WriteLine("ERROR " & ex.MessageText)
             WriteError(If(ex.SqlState = "42P01", 208, 50000), If(ex.SqlState = "42P01", "Invalid object name " & ex.MessageText.Replace("relation ", "").Replace(" does not exist", "").Replace("""", "'") & ".", ex.MessageText))
             WriteDone(If(inProcedure, &HFF, &HFD), 2, 0)
-        Catch ex As TSqlException
-            WriteError(ex.Number, ex.Message)
+        Catch ex As Exception
+            WriteError(If(TypeOf ex Is TSqlException, CType(ex, TSqlException).Number, 50000), ex.Message)
             WriteDone(If(inProcedure, &HFF, &HFD), 2, 0)
         End Try
     End Sub
