@@ -310,6 +310,7 @@ Public Class ScheduledSMSFormTests
         Dim form As frmScheduledSMS = OpenReminders()
         SelectReminder(form, id)
         Raise(form, "btnSendSMSNow_Click")
+        Assert.InRange(CDate(GridValue(form, id, "NextRunTime")), Now.AddMinutes(-1), Now)
         Raise(form, "Timer1_Tick")
         Assert.Equal("now please", Messages().Rows(0)("Body"))
     End Sub
