@@ -408,7 +408,7 @@ Public Class TSqlRewriter
 
     ''' <summary>A .NET format string as PostgreSQL's to_char pattern.</summary>
     Public Shared Function ToCharPattern(ByVal format As String) As String
-        If Regex.IsMatch(format, "^[0#.,]+$") Then Return "FM" & format.Replace("#", "9")
+        If Regex.IsMatch(format, "^[0#.,]+$") Then Return "FM" & New String("9"c, 15) & format.Replace("#", "9")
         Dim sb As New StringBuilder
         Dim i As Integer = 0
         While i < format.Length
