@@ -50,12 +50,7 @@ Public Module Support
 
     ''' <summary>Calls a form's event handler as its control would.</summary>
     Public Sub Raise(ByVal target As Object, ByVal handler As String, Optional ByVal e As EventArgs = Nothing)
-        Dim method As MethodInfo = target.GetType.GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
-        Try
-            method.Invoke(target, New Object() {Nothing, If(e, EventArgs.Empty)})
-        Catch ex As TargetInvocationException
-            Throw ex.InnerException
-        End Try
+        CallPrivate(target, handler, Nothing, If(e, EventArgs.Empty))
     End Sub
 
     Public Function CallPrivate(ByVal target As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
