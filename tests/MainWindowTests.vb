@@ -16,6 +16,7 @@ Public Class MainWindowTests
                                             End Function)
                 Call New frmLocalDBConnection().ShowDialog()
             End Using
+            Settings.Reload()
             Assert.Equal(saved & ";Application Name=edited", LocalDB)
             Assert.Equal(LocalDB, mdiForm.GlobalVariables.ConnectionStringLocalDB)
             Assert.Equal(LocalDB, mdiForm.GlobalVariables.STRConnectionStringFleet)
@@ -30,7 +31,8 @@ Public Class MainWindowTests
             End Using
             Assert.Equal(server, ServerDB)
         Finally
-            Global.ScheduledSMS.My.MySettings.Default.ConnectionStringLocalDB = saved
+            Settings.ConnectionStringLocalDB = saved
+            Settings.Save()
             mdiForm.GlobalVariables.ConnectionStringLocalDB = saved
             mdiForm.GlobalVariables.STRConnectionStringFleet = saved
         End Try

@@ -340,13 +340,13 @@ Public Class ScheduledSMSFormTests
         Exec(ServerDB, "DELETE FROM Cars WHERE PlateNumber = 'ABC150'")
         Raise(form, "btnCopyCarsFromServerToLocal_Click")
         Assert.Equal(4, CInt(Scalar(LocalDB, "SELECT COUNT(*) FROM Cars")))
-        Assert.InRange(Global.ScheduledSMS.My.MySettings.Default.dteCarsDate, Now.AddMinutes(-1), Now)
-        Assert.Equal(Global.ScheduledSMS.My.MySettings.Default.dteCarsDate.ToString, form.txtCarsDate.Text)
+        Assert.InRange(Settings.dteCarsDate, Now.AddMinutes(-1), Now)
+        Assert.Equal(Settings.dteCarsDate.ToString, form.txtCarsDate.Text)
 
         Exec(ServerDB, "DELETE FROM GPSUser WHERE id = 3")
         Raise(form, "btnCopyGPSUserfromServerToLocalDB_Click")
         Assert.Equal(2, CInt(Scalar(LocalDB, "SELECT COUNT(*) FROM GPSUser")))
-        Assert.Equal(Global.ScheduledSMS.My.MySettings.Default.dteGPSUserDate.ToString, form.txtGPSUserDate.Text)
+        Assert.Equal(Settings.dteGPSUserDate.ToString, form.txtGPSUserDate.Text)
     End Sub
 
     <Fact>

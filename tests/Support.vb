@@ -7,15 +7,36 @@ Imports ScheduledSMS
 ''' SQL Server stand-in, and an answer to every modal box so that none hangs the run.
 ''' </summary>
 Public Module Support
+    Private settingsOpened As Boolean
+
+    ''' <summary>
+    ''' The program's settings, read from and saved over its own ScheduledSMS.exe.config: Mono's
+    ''' settings provider takes the configuration of the entry program, which here is the test runner.
+    ''' </summary>
+    Friend ReadOnly Property Settings As Global.ScheduledSMS.My.MySettings
+        Get
+            Dim programSettings As Global.ScheduledSMS.My.MySettings = Global.ScheduledSMS.My.MySettings.Default
+            If Not settingsOpened Then
+                Dim provider As Object = programSettings.Providers("LocalFileSettingsProvider")
+                Dim files As Object = provider.GetType.GetField("impl", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(provider)
+                CallPrivate(files, "CreateExeMap")
+                files.GetType.GetField("exeMapCurrent", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(files).ExeConfigFilename = GetType(mdiForm).Assembly.Location & ".config"
+                programSettings.Reload()
+                settingsOpened = True
+            End If
+            Return programSettings
+        End Get
+    End Property
+
     Public ReadOnly Property ServerDB As String
         Get
-            Return Global.ScheduledSMS.My.MySettings.Default.ConnectionString
+            Return Settings.ConnectionString
         End Get
     End Property
 
     Public ReadOnly Property LocalDB As String
         Get
-            Return Global.ScheduledSMS.My.MySettings.Default.ConnectionStringLocalDB
+            Return Settings.ConnectionStringLocalDB
         End Get
     End Property
 
@@ -67,6 +88,7 @@ Public Module Support
     ''' <summary>The main window as the program starts it: both connection dialogs are answered OK.</summary>
     Public Function MainForm() As ScheduledSMS.mdiForm
         If mainWindow Is Nothing Then
+            Settings.Reload() ' the program's configuration, opened before its window reads it
             mainWindow = Global.ScheduledSMS.My.MyProject.Forms.mdiForm
             Using closer As New ModalAnswer(Function(f)
                                                 CType(f, frmConnectionString).OK_Button.PerformClick()
