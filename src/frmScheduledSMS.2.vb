@@ -186,8 +186,9 @@ Partial Public Class frmScheduledSMS
 
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         Dim strSQL As String
-        ' A reminder row must be selected. The ID goes straight from the grid cell into the
-        ' statement.
+        ' A reminder row must be selected; with none, nothing is deleted. The ID goes straight
+        ' from the grid cell into the statement.
+        If dgReminders.CurrentRow Is Nothing Then Exit Sub
         strSQL = " DELETE ScheduledSMS WHERE ID=" & dgReminders.CurrentRow.Cells("id").Value.ToString
         qFunctions.CreateCommand(strSQL, My.Settings.ConnectionStringLocalDB)
         Refresh_dgReminder()

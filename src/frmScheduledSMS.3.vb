@@ -138,8 +138,9 @@ Partial Public Class frmScheduledSMS
                         ' without the outer comma is never found.
                         If row.Cells("CoveredHours").Value.ToString.Contains("," & intStartHour & ",") Then
                             ' SendMinute is padded to two digits, so 5 becomes "05". The hour is
-                            ' not padded.
-                            row.Cells("NextRunTime").Value = (Now).ToString("yyyy-MM-dd ") & intStartHour & ":" & Strings.Right("0" & row.Cells("SendMinute").Value.ToString, 2)
+                            ' not padded. The hours are added to the date, so hour 24 at 23:xx is
+                            ' midnight, 0 o'clock of the next day.
+                            row.Cells("NextRunTime").Value = DateAdd(DateInterval.Hour, CInt(intStartHour), Today).ToString("yyyy-MM-dd H") & ":" & Strings.Right("0" & row.Cells("SendMinute").Value.ToString, 2)
                         Else
                             ' When no covered hour matches, this loop ends with intCtr at 25. So
                             ' the test below sends a schedule to the next day both when nothing
@@ -161,7 +162,9 @@ Partial Public Class frmScheduledSMS
                                     End If
                                 Next intCtr
 
-                                row.Cells("NextRunTime").Value = (DateAdd(DateInterval.Day, 1, Now)).ToString("yyyy-MM-dd ") & intCtr.ToString & ":" & Strings.Right("0" & row.Cells("SendMinute").Value.ToString, 2)
+                                ' The hour is added to the next day's date, so 24, or 25 when no hour
+                                ' from 1 to 24 is covered, runs on into the day after.
+                                row.Cells("NextRunTime").Value = DateAdd(DateInterval.Hour, intCtr, DateAdd(DateInterval.Day, 1, Today)).ToString("yyyy-MM-dd H") & ":" & Strings.Right("0" & row.Cells("SendMinute").Value.ToString, 2)
 
                             Else
 
@@ -289,8 +292,9 @@ Partial Public Class frmScheduledSMS
 
             End Using
         Catch ex As SqlException
-            ' A SqlException is swallowed, so the count prefix and any plates read so far are
-            ' still returned.
+            ' On a SqlException the partial list is dropped, and the empty result is logged as
+            ' "DEADSIGNAL not send".
+            strResult = ""
             If ex.Message.Contains("network") Then
             End If
         End Try
@@ -394,8 +398,11 @@ Partial Public Class frmScheduledSMS
         strSQL += "  AND GPSTIME < GETDATE() "
         strSQL += " ORDER BY GPSTIME DESC, Distance ;"
 
-        strResult = qFunctions.GetScalar(strSQL, My.Settings.ConnectionString)
+        strResult = Convert.ToString(qFunctions.GetScalar(strSQL, My.Settings.ConnectionString))
 
+        ' No car with this plate, or a null location column, gives no row or NULL, so there is no
+        ' "|" and the empty result is logged as "W not send".
+        If InStr(strResult, "|") = 0 Then Return ""
 
         ' The "|" plus gpstime tail is there only for the query, and it is cut off here.
         strResult = Mid(strResult, 1, InStr(strResult, "|") - 1)

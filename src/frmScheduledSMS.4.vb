@@ -149,7 +149,8 @@ Partial Public Class frmScheduledSMS
         _str = IIf(rdoTypeCommand_Edit.Checked, "Command:", "Messages:") + txtMessageCommandToSend.Text
 
         ' Requires a current reminder row whose id cell converts to an integer. With no row
-        ' selected, CurrentRow is Nothing and this throws.
+        ' selected, no trigger dialog opens.
+        If dgReminders.CurrentRow Is Nothing Then Exit Sub
         Dim _frm As New frmSchedulerNewTrigger(CInt(dgReminders.CurrentRow.Cells("id").Value.ToString()), _str)
         _frm.ShowDialog()
     End Sub
@@ -255,24 +256,24 @@ Partial Public Class frmScheduledSMS
                             strReturnSQL &= ", [PlateNumber] = '" & reader.Item("PlateNumber").ToString.Replace("'", "''") & "' "
                             strReturnSQL &= ", [Garage] = '" & IIf(reader.Item("Garage").ToString = "", "0", reader.Item("Garage").ToString).ToString.Replace("'", "''") & "' "
                             strReturnSQL &= ", [Model] = '" & reader.Item("Model").ToString.Replace("'", "''") & "' "
-                            strReturnSQL &= ", [OwnerCode] = " & reader.Item("OwnerCode").ToString & " "
-                            strReturnSQL &= ", [GPSModel] = " & reader.Item("GPSModel").ToString & " "
+                            strReturnSQL &= ", [OwnerCode] = " & IIf(reader.Item("OwnerCode").ToString = "", "0", reader.Item("OwnerCode").ToString) & " "
+                            strReturnSQL &= ", [GPSModel] = " & IIf(reader.Item("GPSModel").ToString = "", "0", reader.Item("GPSModel").ToString) & " "
                             strReturnSQL &= ", [GPSPassword] = '" & reader.Item("GPSPassword").ToString.Replace("'", "''") & "' "
-                            ' Dates and bits are written as the reader's ToString text, so the
-                            ' current culture's format must be one SQL Server can parse. A null
-                            ' date becomes '', which SQL Server stores as 1900-01-01.
-                            strReturnSQL &= ", [SMSLoadSchedule] = '" & reader.Item("SMSLoadSchedule").ToString & "' "
+                            ' Dates are written by SqlLiteral in one fixed format, whatever the
+                            ' machine's regional settings, and a null date stays NULL. Bits are
+                            ' written as the reader's ToString text, and fractions in invariant form.
+                            strReturnSQL &= ", [SMSLoadSchedule] = " & SqlLiteral(reader.Item("SMSLoadSchedule")) & " "
                             strReturnSQL &= ", [Awake] = '" & reader.Item("Awake").ToString & "' "
                             strReturnSQL &= ", [Interval] = " & IIf(reader.Item("Interval").ToString = "", "0", reader.Item("Interval").ToString) & " "
                             strReturnSQL &= ", [CurrentInterval] = " & IIf(reader.Item("CurrentInterval").ToString = "", "0", reader.Item("CurrentInterval").ToString) & " "
-                            strReturnSQL &= ", [SpeedLimit] = " & reader.Item("SpeedLimit").ToString & " "
-                            strReturnSQL &= ", [LastKnownLatLonDate] = '" & reader.Item("LastKnownLatLonDate").ToString & "' "
+                            strReturnSQL &= ", [SpeedLimit] = " & IIf(reader.Item("SpeedLimit").ToString = "", "0", reader.Item("SpeedLimit").ToString) & " "
+                            strReturnSQL &= ", [LastKnownLatLonDate] = " & SqlLiteral(reader.Item("LastKnownLatLonDate")) & " "
                             ' LastKnownLatitude and LastKnownLongitude are NOT NULL in the local
                             ' table, so empty values become 0 rather than NULL.
-                            strReturnSQL &= ", [LastKnownLatitude] = " & IIf(reader.Item("LastKnownLatitude").ToString = "", "0", reader.Item("LastKnownLatitude").ToString) & " "
-                            strReturnSQL &= ", [LastKnownLongitude] = " & IIf(reader.Item("LastKnownLongitude").ToString = "", "0", reader.Item("LastKnownLongitude").ToString) & " "
+                            strReturnSQL &= ", [LastKnownLatitude] = " & IIf(reader.Item("LastKnownLatitude").ToString = "", "0", Convert.ToString(reader.Item("LastKnownLatitude"), Globalization.CultureInfo.InvariantCulture)) & " "
+                            strReturnSQL &= ", [LastKnownLongitude] = " & IIf(reader.Item("LastKnownLongitude").ToString = "", "0", Convert.ToString(reader.Item("LastKnownLongitude"), Globalization.CultureInfo.InvariantCulture)) & " "
                             strReturnSQL &= ", [LastKnownID] = " & IIf(reader.Item("LastKnownID").ToString = "", "0", reader.Item("LastKnownID").ToString) & " "
-                            strReturnSQL &= ", [ValidTo] = '" & reader.Item("ValidTo").ToString & "' "
+                            strReturnSQL &= ", [ValidTo] = " & SqlLiteral(reader.Item("ValidTo")) & " "
                             strReturnSQL &= ", [LastKnownStreet] = '" & reader.Item("LastKnownStreet").ToString.Replace("'", "''") & "' "
                             strReturnSQL &= ", [LastKnownBarangay] = '" & reader.Item("LastKnownBarangay").ToString.Replace("'", "''") & "' "
                             strReturnSQL &= ", [LastKnownCity] = '" & reader.Item("LastKnownCity").ToString.Replace("'", "''") & "' "
@@ -284,27 +285,27 @@ Partial Public Class frmScheduledSMS
                             strReturnSQL &= ", [LastKnownPower] = " & IIf(reader.Item("LastKnownPower").ToString = "", "0", reader.Item("LastKnownPower").ToString) & " "
                             strReturnSQL &= ", [LastKnownDoor] = " & IIf(reader.Item("LastKnownDoor").ToString = "", "0", reader.Item("LastKnownDoor").ToString) & " "
                             strReturnSQL &= ", [Switch] = '" & IIf(reader.Item("Switch").ToString = "", "FALSE", reader.Item("Switch").ToString) & "' "
-                            strReturnSQL &= ", [UserType] = " & reader.Item("UserType").ToString & " "
-                            strReturnSQL &= ", [GarageLatitude] = " & IIf(reader.Item("GarageLatitude").ToString = "", "0", reader.Item("GarageLatitude").ToString) & " "
-                            strReturnSQL &= ", [GarageLongitude] = " & IIf(reader.Item("GarageLongitude").ToString = "", "0", reader.Item("GarageLongitude").ToString) & " "
+                            strReturnSQL &= ", [UserType] = " & IIf(reader.Item("UserType").ToString = "", "0", reader.Item("UserType").ToString) & " "
+                            strReturnSQL &= ", [GarageLatitude] = " & IIf(reader.Item("GarageLatitude").ToString = "", "0", Convert.ToString(reader.Item("GarageLatitude"), Globalization.CultureInfo.InvariantCulture)) & " "
+                            strReturnSQL &= ", [GarageLongitude] = " & IIf(reader.Item("GarageLongitude").ToString = "", "0", Convert.ToString(reader.Item("GarageLongitude"), Globalization.CultureInfo.InvariantCulture)) & " "
                             strReturnSQL &= ", [CodingDay] = " & IIf(reader.Item("CodingDay").ToString = "", "0", reader.Item("CodingDay").ToString) & " "
                             strReturnSQL &= ", [CurrentKM] = " & IIf(reader.Item("CurrentKM").ToString = "", "0", reader.Item("CurrentKM").ToString) & " "
                             strReturnSQL &= ", [GeoFenceStatus] = " & IIf(reader.Item("GeoFenceStatus").ToString = "", "0", reader.Item("GeoFenceStatus").ToString) & " "
                             strReturnSQL &= ", [Immobilized] = " & IIf(reader.Item("Immobilized").ToString = "", "0", reader.Item("Immobilized").ToString) & " "
                             strReturnSQL &= ", [ReceivedBy] = '" & reader.Item("ReceivedBy").ToString.Replace("'", "''") & "' "
-                            strReturnSQL &= ", [LastKnownGeoCodeLocationDistance] = " & IIf(reader.Item("LastKnownGeoCodeLocationDistance").ToString = "", "0", reader.Item("LastKnownGeoCodeLocationDistance").ToString) & " "
+                            strReturnSQL &= ", [LastKnownGeoCodeLocationDistance] = " & IIf(reader.Item("LastKnownGeoCodeLocationDistance").ToString = "", "0", Convert.ToString(reader.Item("LastKnownGeoCodeLocationDistance"), Globalization.CultureInfo.InvariantCulture)) & " "
                             strReturnSQL &= ", [FixThreshold] = " & IIf(reader.Item("FixThreshold").ToString = "", "0", reader.Item("FixThreshold").ToString) & " "
-                            strReturnSQL &= ", [LastKnownGPSSignalDate] = '" & reader.Item("LastKnownGPSSignalDate").ToString & "' "
+                            strReturnSQL &= ", [LastKnownGPSSignalDate] = " & SqlLiteral(reader.Item("LastKnownGPSSignalDate")) & " "
                             strReturnSQL &= ", [LastKnownSentCommand] = '" & reader.Item("LastKnownSentCommand").ToString.Replace("'", "''") & "' "
-                            strReturnSQL &= ", [LastKnownSentCommandDate] = '" & reader.Item("LastKnownSentCommandDate").ToString & "' "
+                            strReturnSQL &= ", [LastKnownSentCommandDate] = " & SqlLiteral(reader.Item("LastKnownSentCommandDate")) & " "
                             strReturnSQL &= ", [LastKnownSentCommandSender] = '" & reader.Item("LastKnownSentCommandSender").ToString.Replace("'", "''") & "' "
                             strReturnSQL &= ", [LimitWhere] = '" & IIf(reader.Item("LimitWhere").ToString = "", "FALSE", reader.Item("LimitWhere").ToString) & "' "
-                            strReturnSQL &= ", [InstalledDate] = '" & reader.Item("InstalledDate").ToString & "' "
+                            strReturnSQL &= ", [InstalledDate] = " & SqlLiteral(reader.Item("InstalledDate")) & " "
                             strReturnSQL &= ", [Grouping1] = '" & reader.Item("Grouping1").ToString.Replace("'", "''") & "' "
-                            strReturnSQL &= ", [DateModified] = '" & reader.Item("DateModified").ToString & "' "
-                            strReturnSQL &= ", [DateCreated] = '" & reader.Item("DateCreated").ToString & "' "
+                            strReturnSQL &= ", [DateModified] = " & SqlLiteral(reader.Item("DateModified")) & " "
+                            strReturnSQL &= ", [DateCreated] = " & SqlLiteral(reader.Item("DateCreated")) & " "
                             strReturnSQL &= ", [Agent] = '" & reader.Item("Agent").ToString.Replace("'", "''") & "' "
-                            strReturnSQL &= ", [DateDelivered] = '" & reader.Item("DateDelivered").ToString & "' "
+                            strReturnSQL &= ", [DateDelivered] = " & SqlLiteral(reader.Item("DateDelivered")) & " "
 
                             ' UNION drops rows identical in every column; rows with distinct IDs
                             ' are all kept.
@@ -346,9 +347,11 @@ Partial Public Class frmScheduledSMS
             End Using
         Catch ex As SqlException
             ' Only SqlExceptions whose message contains "network" (case-sensitive) are shown.
-            ' Other SqlExceptions end silently, and non-SQL exceptions propagate.
+            ' Other exceptions propagate to the caller, as in the GPSUser copy.
             If ex.Message.Contains("network") Then
                 lblSystemMessage.Text = Now.ToLongTimeString & "  " & ex.Message
+            Else
+                Throw ex
             End If
         End Try
     End Sub

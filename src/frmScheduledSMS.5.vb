@@ -65,15 +65,16 @@ Partial Public Class frmScheduledSMS
                             strInsert += " SELECT  "
                             strInsert += " [ID] = " & dtrResult.Item("ID").ToString & " "
                             ' Text values are wrapped in single quotes, with any embedded quote
-                            ' doubled so it stays inside the literal.
+                            ' doubled so it stays inside the literal. The dates and network
+                            ' numbers go through SqlLiteral, so a null stays NULL.
                             strInsert += ", [UserName] = '" & dtrResult.Item("UserName").ToString.Replace("'", "''") & "' "
                             strInsert += ", [PhoneNumber] = '" & dtrResult.Item("PhoneNumber").ToString.Replace("'", "''") & "' "
-                            strInsert += ", [ValidFrom] = '" & dtrResult.Item("ValidFrom").ToString.Replace("'", "''") & "' "
-                            strInsert += ", [ValidTo] = '" & dtrResult.Item("ValidTo").ToString.Replace("'", "''") & "' "
+                            strInsert += ", [ValidFrom] = " & SqlLiteral(dtrResult.Item("ValidFrom")) & " "
+                            strInsert += ", [ValidTo] = " & SqlLiteral(dtrResult.Item("ValidTo")) & " "
                             strInsert += ", [GatewayNotification] = '" & dtrResult.Item("GatewayNotification").ToString.Replace("'", "''") & "' "
                             strInsert += ", [PhoneNetwork] = '" & dtrResult.Item("PhoneNetwork").ToString.Replace("'", "''") & "' "
-                            strInsert += ", [Phone_Network] = '" & dtrResult.Item("Phone_Network").ToString.Replace("'", "''") & "' "
-                            strInsert += ", [PhoneNetworkCappingInterval] = '" & dtrResult.Item("PhoneNetworkCappingInterval").ToString.Replace("'", "''") & "' "
+                            strInsert += ", [Phone_Network] = " & SqlLiteral(dtrResult.Item("Phone_Network")) & " "
+                            strInsert += ", [PhoneNetworkCappingInterval] = " & SqlLiteral(dtrResult.Item("PhoneNetworkCappingInterval")) & " "
                             strInsert += " UNION"
                         End While
                         ' With no source rows, nothing is inserted and the recreated table stays
@@ -107,6 +108,16 @@ Partial Public Class frmScheduledSMS
         End Try
     End Sub
 
+
+    ''' <summary>
+    ''' A value read from the server as a literal of a copy's INSERT: NULL for a null value, a date
+    ''' in ISO 8601 form whatever the machine's regional settings, and other values quoted.
+    ''' </summary>
+    Private Shared Function SqlLiteral(ByVal _value As Object) As String
+        If IsDBNull(_value) Then Return "NULL"
+        If TypeOf _value Is Date Then Return "'" & CDate(_value).ToString("yyyy-MM-ddTHH:mm:ss.fff", Globalization.CultureInfo.InvariantCulture) & "'"
+        Return "'" & _value.ToString.Replace("'", "''") & "'"
+    End Function
 
     Private Sub btnRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRefresh.Click
         ' ####################################################################################

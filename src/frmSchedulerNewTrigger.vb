@@ -58,9 +58,11 @@ Public Class frmSchedulerNewTrigger
     ''' </summary>
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
-    Private Sub clbMonths_SelectedValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles clbMonths.SelectedValueChanged
-        ' The text is rebuilt from all checked items on every change, so unchecked months drop
-        ' out. Each entry ends with a comma, which btnOk_Click removes.
+    Private Sub clbMonths_SelectedValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles clbMonths.SelectedValueChanged, clbMonths.LostFocus
+        ' The text is rebuilt from all checked items on every change, and when the list loses
+        ' focus, as unchecking the selected item changes no selection. So unchecked months drop
+        ' out and the "Pick Months pls." prompt goes. Each entry ends with a comma, which
+        ' btnOk_Click removes.
         cboMonths.Text = ""
         For Each aItem In clbMonths.CheckedItems
             With cboMonths
@@ -96,7 +98,7 @@ Public Class frmSchedulerNewTrigger
     ''' </summary>
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
-    Private Sub clbDays_SelectedValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles clbDays.SelectedValueChanged
+    Private Sub clbDays_SelectedValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles clbDays.SelectedValueChanged, clbDays.LostFocus
         cboDays.Text = ""
         For Each aItem In clbDays.CheckedItems
             With cboDays
@@ -186,7 +188,7 @@ Public Class frmSchedulerNewTrigger
     ''' </summary>
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
-    Private Sub clbNthDays_SelectedValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles clbNthDays.SelectedValueChanged
+    Private Sub clbNthDays_SelectedValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles clbNthDays.SelectedValueChanged, clbNthDays.LostFocus
         cboNthDays.Text = ""
         For Each aItem In clbNthDays.CheckedItems
             With cboNthDays
@@ -232,7 +234,7 @@ Public Class frmSchedulerNewTrigger
     ''' </summary>
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
-    Private Sub clbWeekDays_SelectedValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles clbWeekDays.SelectedValueChanged
+    Private Sub clbWeekDays_SelectedValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles clbWeekDays.SelectedValueChanged, clbWeekDays.LostFocus
         cboWeekdays.Text = ""
         For Each aItem In clbWeekDays.CheckedItems
             With cboWeekdays
@@ -422,6 +424,8 @@ Public Class frmSchedulerNewTrigger
 
                 'create schedule  
                 INTNewScheduleID = CreateCommand_SProc_New_Schedule_row(txtName.Text, strStatus, STRDetails)
+                ' Without a new schedule id, nothing is saved and the form stays open.
+                If INTNewScheduleID = 0 Then Exit Sub
 
                 STRSQL = ""
                 STRSQL += " INSERT INTO ScheduleTrigger (TriggerType,Details,StartDate,DailyWeeklyRecur,Months,[Days],nthDay,[WeekDay],[Enabled],Schedule_ID) "
@@ -482,6 +486,8 @@ Public Class frmSchedulerNewTrigger
 
         Select Case _strTriggerType
             Case "WEEKLY"
+                ' With no weekday ticked there is no run day, so no detail rows are written.
+                If _strWeekDay.Length = 0 Then Exit Select
 
                 STRSQL = ""
                 Dim dteFirstDate As Date
@@ -510,7 +516,7 @@ Public Class frmSchedulerNewTrigger
                 STRSQL = ""
                 ' The earliest of the per-weekday run dates becomes the trigger's NextRuntime.
                 STRSQL += " SELECT TOP 1 NextRunTime FROM ScheduleTriggerdetails WHERE ScheduleTrigger_ID = " & _strScheduleTrigger_ID & " ORDER BY NextRunTime "
-                Dim dteNextRuntime As Date = qFunctions.GetScalar(STRSQL, STRConnectionString)
+                Dim dteNextRuntime As Date = qFunctions.GetScalar(STRSQL, My.Settings.ConnectionStringLocalDB)
 
                 STRSQL = ""
                 STRSQL += " UPDATE ScheduleTrigger SET NextRuntime = '" & dteNextRuntime.ToString("yyyy-MM-dd") & "' WHERE ID = " & _strScheduleTrigger_ID
@@ -612,8 +618,9 @@ Public Class frmSchedulerNewTrigger
     End Function
 
     Private Sub frmSchedulerNewTrigger_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' The connection string is chosen from the main form's status label text. It is used by
-        ' the stored-procedure call and by the NextRunTime lookup.
+        ' The connection string is chosen from the main form's status label text. The
+        ' stored-procedure call and the NextRunTime lookup use the local database, where the
+        ' trigger rows are written.
         If My.Forms.mdiForm.StatusStrip1.Items("ToolStripStatusLabel1").Text = "Access:Disconnected" Then
             STRConnectionString = mdiForm.GlobalVariables.ConnectionStringLocalDB
         Else
@@ -783,7 +790,7 @@ Public Class frmSchedulerNewTrigger
             Dim ReturnValue As SqlClient.SqlParameter
 
 
-            objConnection = New SqlClient.SqlConnection(STRConnectionString)
+            objConnection = New SqlClient.SqlConnection(My.Settings.ConnectionStringLocalDB)
             Using (objConnection)
                 objCommand = New SqlClient.SqlCommand
                 Using (objCommand)
@@ -816,7 +823,7 @@ Public Class frmSchedulerNewTrigger
             Return INTRecordCount
         Catch ex As Exception
             ' On an exception the function returns Nothing, which becomes 0 in the caller's
-            ' Integer.
+            ' Integer, and the caller saves nothing.
             MsgBox("CreateCommand_Sproc_New_Schedule_Row " & vbCr & ex.Message)
             Exit Function
         End Try

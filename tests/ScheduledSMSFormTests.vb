@@ -37,14 +37,16 @@ Public Class ScheduledSMSFormTests
     <Fact>
     Public Sub LoadCopiesCarsAndUsersAndListsReminders()
         Exec(LocalDB, "IF OBJECT_ID('dbo.Cars', 'U') IS NOT NULL DROP TABLE dbo.Cars; DELETE FROM GPSUser")
+        Exec(ServerDB, "UPDATE Cars SET OwnerCode = NULL, GPSModel = NULL, SpeedLimit = NULL, UserType = NULL WHERE PlateNumber = 'ABC14X'")
         Dim id As Integer = AddReminder(1, "+639171234567", "MESSAGE", "hello", Now.AddHours(2), 30)
         Dim form As frmScheduledSMS = OpenReminders()
 
         Assert.Equal(5, CInt(Scalar(LocalDB, "SELECT COUNT(*) FROM Cars")))
         Assert.Equal(Scalar(ServerDB, "SELECT MIN(ID) FROM Cars WHERE PlateNumber = 'ABC150'"), Scalar(LocalDB, "SELECT ID FROM Cars WHERE PlateNumber = 'ABC150'"))
         Assert.Equal("ABCTaxi", Scalar(LocalDB, "SELECT UserName FROM GPSUser WHERE id = 1"))
-        Assert.Equal(0, CInt(Scalar(LocalDB, "SELECT PhoneNetworkCappingInterval FROM GPSUser WHERE id = 3")))
-        Assert.Equal(New Date(1900, 1, 1), CDate(Scalar(LocalDB, "SELECT ValidTo FROM GPSUser WHERE id = 3")))
+        Dim nulls As DataRow = Rows(LocalDB, "SELECT Phone_Network, PhoneNetworkCappingInterval, ValidTo FROM GPSUser WHERE id = 3").Rows(0)
+        Assert.True(nulls.ItemArray.All(Function(v) IsDBNull(v)))
+        Assert.IsType(Of DBNull)(Scalar(LocalDB, "SELECT ValidTo FROM Cars WHERE PlateNumber = 'ABC14X'"))
         Assert.Equal(1, form.dgReminders.Rows.Count)
         Assert.Equal(id.ToString, form.txtID.Text)
         Assert.Equal("hello", form.txtMessageCommandToSend.Text)
@@ -203,6 +205,10 @@ Public Class ScheduledSMSFormTests
         Raise(form, "btnDelete_Click")
         Assert.Equal(keep, CInt(Scalar(LocalDB, "SELECT ID FROM ScheduledSMS")))
         Assert.Equal(1, form.dgReminders.Rows.Count)
+        Exec(LocalDB, "DELETE FROM ScheduledSMS")
+        Raise(form, "btnRefresh_Click")
+        Raise(form, "btnDelete_Click")
+        Assert.Equal(0, form.dgReminders.Rows.Count)
     End Sub
 
     <Fact>
@@ -227,14 +233,16 @@ Public Class ScheduledSMSFormTests
         Dim hour As Integer = Math.Max(Now.Hour, 1)
         Dim laterToday As Integer = AddReminder(1, "+639171234567", "MESSAGE", "later", Now.AddMinutes(-1), 0, "," & (Now.Hour + 1).ToString & ",", True, 5)
         Dim tomorrow As Integer = AddReminder(1, "+639171234567", "MESSAGE", "tomorrow", Now.AddMinutes(-1), 0, ",24," & hour.ToString & ",", True, 7)
+        Dim noHour As Integer = AddReminder(1, "+639171234567", "MESSAGE", "no hour", Now.AddMinutes(-1), 0, ",0,", True, 5)
         Dim form As frmScheduledSMS = SendPass()
-        If Now.Hour < 23 Then
-            Assert.Equal(Today.AddHours(Now.Hour + 1).AddMinutes(5), CDate(GridValue(form, laterToday, "NextRunTime")))
-        End If
+        ' At 23:xx the next hour is 24, which is midnight.
+        Assert.Equal(Today.AddHours(Now.Hour + 1).AddMinutes(5), CDate(GridValue(form, laterToday, "NextRunTime")))
+        Assert.Equal(Today.AddDays(2).AddHours(1).AddMinutes(5), CDate(GridValue(form, noHour, "NextRunTime")))
+        Raise(form, "Timer1_Tick")
         If Now.Hour >= 1 AndAlso Now.Hour < 23 Then
             Assert.Equal(Today.AddDays(1).AddHours(hour).AddMinutes(7), CDate(GridValue(form, tomorrow, "NextRunTime")))
         End If
-        Assert.Equal(2, Messages().Rows.Count)
+        Assert.Equal(3, Messages().Rows.Count)
     End Sub
 
     <Fact>
@@ -250,8 +258,10 @@ Public Class ScheduledSMSFormTests
     <Fact>
     Public Sub SendPassAnswersTheWhereCommand()
         Dim plate As String = CStr(Scalar(ServerDB, "SELECT PlateNumber FROM Cars WHERE PlateNumber LIKE 'ABC12%'"))
+        AddReminder(1, "+639171234567", "COMMAND", "W NOCAR1", Now.AddMinutes(-1), 30)
         AddReminder(1, "+639171234567", "COMMAND", "W " & plate, Now.AddMinutes(-1), 30)
-        SendPass()
+        Dim form As frmScheduledSMS = SendPass()
+        Assert.Contains(form.dgLogs.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("Message").Value) = "W not send ")
         Dim seen As Date = CDate(Scalar(ServerDB, "SELECT LastKnownLatLonDate FROM Cars WHERE PlateNumber = @p0", plate))
         Dim body As String = CStr(Messages().Rows(0)("Body"))
         Assert.StartsWith(plate & " in Ayala Ave,San Lorenzo,Makati, 100-mtr near Ayala Triangle @0kph -- As of " & seen.ToString("MMM d, yyyy h:mmtt"), body)
@@ -347,6 +357,21 @@ Public Class ScheduledSMSFormTests
         Raise(form, "btnCopyGPSUserfromServerToLocalDB_Click")
         Assert.Equal(2, CInt(Scalar(LocalDB, "SELECT COUNT(*) FROM GPSUser")))
         Assert.Equal(Settings.dteGPSUserDate.ToString, form.txtGPSUserDate.Text)
+
+        Exec(ServerDB, "UPDATE GPSUser SET ValidTo = '2027-03-04 05:06:07'")
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Raise(form, "btnCopyCarsFromServerToLocal_Click")
+            Raise(form, "btnCopyGPSUserfromServerToLocalDB_Click")
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+        Dim server As DataRow = Rows(ServerDB, "SELECT LastKnownLatLonDate, LastKnownLatitude FROM Cars WHERE PlateNumber = 'ABC14X'").Rows(0)
+        Dim local As DataRow = Rows(LocalDB, "SELECT LastKnownLatLonDate, LastKnownLatitude FROM Cars WHERE PlateNumber = 'ABC14X'").Rows(0)
+        Assert.Equal(CDate(server(0)).ToString("s"), CDate(local(0)).ToString("s"))
+        Assert.Equal(server(1), local(1))
+        Assert.Equal(New Date(2027, 3, 4, 5, 6, 7), Scalar(LocalDB, "SELECT ValidTo FROM GPSUser WHERE id = 1"))
     End Sub
 
     <Fact>

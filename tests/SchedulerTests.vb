@@ -111,6 +111,7 @@ Public Class SchedulerTests
 
     <Fact>
     Public Sub MonthlyWithoutMonthAndCancelSaveNothing()
+        Raise(OpenForm(Of frmScheduledSMS)("frmScheduledSMS"), "btnScheduler_Click")
         Dim stillOpen As Boolean
         FromReminder(Sub(d)
                          d.rdoMonthly.Checked = True
@@ -143,6 +144,20 @@ Public Class SchedulerTests
         Assert.Equal(schedule("ID"), Triggers().Rows(0)("Schedule_ID"))
         Assert.Equal(1, form.dgSchedules.Rows.Count)
         Assert.Equal("DAILY", form.dgSchedules.Rows(0).Cells("TriggerType").Value)
+
+        Exec(LocalDB, "DROP PROCEDURE sp_Insert_Schedule")
+        Try
+            Dim dialog As New frmSchedulerNewTrigger(0, "No procedure")
+            dialog.rdoDaily.Checked = True
+            Using answer As New ModalAnswer
+                Raise(dialog, "btnOk_Click")
+                Assert.Contains(answer.Texts, Function(t) t.StartsWith("CreateCommand_Sproc_New_Schedule_Row"))
+            End Using
+        Finally
+            Exec(LocalDB, "CREATE PROCEDURE sp_Insert_Schedule @Name varchar(100), @Status varchar(20), @TriggersDescription varchar(500) AS BEGIN " &
+                 "INSERT INTO Schedule (Name, Status, TriggersDescription) VALUES (@Name, @Status, @TriggersDescription) RETURN SCOPE_IDENTITY() END")
+        End Try
+        Assert.Equal(1, Triggers().Rows.Count)
     End Sub
 
     <Fact>
@@ -173,6 +188,19 @@ Public Class SchedulerTests
         Assert.Equal(New Date(2027, 1, 8), details(1)("NextRunTime"))
         Assert.Equal(New Date(2027, 1, 8), row("NextRuntime"))
         Assert.Equal("Every Monday,Friday every 2 weeks, starting 2027/01/06", form.dgSchedules.Rows(0).Cells("Details").Value)
+
+        form.dgSchedules.CurrentCell = form.dgSchedules.Rows(0).Cells("Name")
+        Using answer As New ModalAnswer(Function(f)
+                                            Dim dialog As frmSchedulerNewTrigger = CType(f, frmSchedulerNewTrigger)
+                                            dialog.chkMonday.Checked = False
+                                            dialog.chkFriday.Checked = False
+                                            Raise(dialog, "btnOk_Click")
+                                            Return DialogResult.Cancel
+                                        End Function)
+            Raise(form, "dgSchedules_CellDoubleClick", New DataGridViewCellEventArgs(1, 0))
+        End Using
+        Assert.Equal("", Triggers().Rows(0)("WeekDay"))
+        Assert.Equal(0, CInt(Scalar(LocalDB, "SELECT COUNT(*) FROM ScheduleTriggerDetails")))
     End Sub
 
     <Fact>
@@ -186,6 +214,15 @@ Public Class SchedulerTests
         Assert.Equal("Monday,Sunday,", dialog.cboWeekdays.Text)
         Assert.False(dialog.chkEnabled.Checked)
         Assert.Equal("Edit Trigger", dialog.Text)
+
+        ' Opening and closing the months list, then unchecking its selected month.
+        Raise(dialog, "cboMonths_DropDown")
+        CallPrivate(dialog.clbMonths, "OnLostFocus", EventArgs.Empty)
+        Assert.Equal("January,March,", dialog.cboMonths.Text)
+        dialog.clbMonths.SelectedIndex = 3
+        dialog.clbMonths.SetItemChecked(3, False)
+        CallPrivate(dialog.clbMonths, "OnLostFocus", EventArgs.Empty)
+        Assert.Equal("January,", dialog.cboMonths.Text)
     End Sub
 
     <Fact>
