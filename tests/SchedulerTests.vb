@@ -167,17 +167,11 @@ Public Class SchedulerTests
         Exec(LocalDB, "INSERT INTO ScheduleTrigger (Schedule_ID, TriggerType, Details, StartDate, DailyWeeklyRecur, Months, [Days], nthDay, [WeekDay], [Enabled]) " &
              "VALUES (@p0, 'WEEKLY', 'old', @p1, 2, '', '', '', '1', 1)", scheduleId, start)
         Dim form As frmScheduler = OpenForm(Of frmScheduler)("frmScheduler")
-        form.dgSchedules.CurrentCell = form.dgSchedules.Rows(0).Cells("Name")
         Dim shown As String = ""
-        Using answer As New ModalAnswer(Function(f)
-                                            Dim dialog As frmSchedulerNewTrigger = CType(f, frmSchedulerNewTrigger)
-                                            shown = String.Join("|", dialog.rdoWeekly.Checked, dialog.chkMonday.Checked, dialog.chkFriday.Checked, dialog.nudRecurWeek.Value, dialog.dtpStart.Value.Date = start, dialog.chkEnabled.Checked, dialog.txtName.Text)
-                                            dialog.chkFriday.Checked = True
-                                            Raise(dialog, "btnOk_Click")
-                                            Return DialogResult.Cancel
-                                        End Function)
-            Raise(form, "dgSchedules_CellDoubleClick", New DataGridViewCellEventArgs(1, 0))
-        End Using
+        EditFirstTrigger(form, Sub(dialog)
+                                   shown = String.Join("|", dialog.rdoWeekly.Checked, dialog.chkMonday.Checked, dialog.chkFriday.Checked, dialog.nudRecurWeek.Value, dialog.dtpStart.Value.Date = start, dialog.chkEnabled.Checked, dialog.txtName.Text)
+                                   dialog.chkFriday.Checked = True
+                               End Sub)
         Assert.Equal("True|True|False|2|True|True|Weekly", shown)
         Dim row As DataRow = Triggers().Rows(0)
         Assert.Equal("1,5", row("WeekDay"))
@@ -189,18 +183,24 @@ Public Class SchedulerTests
         Assert.Equal(New Date(2027, 1, 8), row("NextRuntime"))
         Assert.Equal("Every Monday,Friday every 2 weeks, starting 2027/01/06", form.dgSchedules.Rows(0).Cells("Details").Value)
 
+        EditFirstTrigger(form, Sub(dialog)
+                                   dialog.chkMonday.Checked = False
+                                   dialog.chkFriday.Checked = False
+                               End Sub)
+        Assert.Equal("", Triggers().Rows(0)("WeekDay"))
+        Assert.Equal(0, CInt(Scalar(LocalDB, "SELECT COUNT(*) FROM ScheduleTriggerDetails")))
+    End Sub
+
+    ''' <summary>Double-clicks the first schedule, lets fill set up its trigger dialog, and presses OK.</summary>
+    Private Shared Sub EditFirstTrigger(ByVal form As frmScheduler, ByVal fill As Action(Of frmSchedulerNewTrigger))
         form.dgSchedules.CurrentCell = form.dgSchedules.Rows(0).Cells("Name")
         Using answer As New ModalAnswer(Function(f)
-                                            Dim dialog As frmSchedulerNewTrigger = CType(f, frmSchedulerNewTrigger)
-                                            dialog.chkMonday.Checked = False
-                                            dialog.chkFriday.Checked = False
-                                            Raise(dialog, "btnOk_Click")
+                                            fill(CType(f, frmSchedulerNewTrigger))
+                                            Raise(f, "btnOk_Click")
                                             Return DialogResult.Cancel
                                         End Function)
             Raise(form, "dgSchedules_CellDoubleClick", New DataGridViewCellEventArgs(1, 0))
         End Using
-        Assert.Equal("", Triggers().Rows(0)("WeekDay"))
-        Assert.Equal(0, CInt(Scalar(LocalDB, "SELECT COUNT(*) FROM ScheduleTriggerDetails")))
     End Sub
 
     <Fact>
