@@ -11,7 +11,7 @@ Public Class frmDateDialog
         Me.Close()
     End Sub
 
-    Private Sub Dialog1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub frmDateDialog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         ' This runs before SetDate. When SetDate changes the selection, DateChanged rewrites the
         ' label with the new date.
         Label1.Text = "Selected: " & MonthCalendar1.SelectionStart.ToShortDateString & DateTimePicker1.Value.ToString(" hh:mm tt")

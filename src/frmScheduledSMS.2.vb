@@ -5,7 +5,7 @@ Partial Public Class frmScheduledSMS
 
     Shared qFunctions As New qlib.QClass
  
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmScheduledSMS_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The interval is in milliseconds, so the minutes value is multiplied by 60000 (5 minutes
         ' gives 300000 ms). A Windows Forms timer rejects an interval below 1 ms, so this value
         ' must be at least one minute when the form loads.
@@ -211,7 +211,7 @@ Partial Public Class frmScheduledSMS
     ''' <summary>
     ''' This changes only the grid cell. The database row is left as it is.
     ''' </summary>
-    Private Sub NumericUpDown2_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nudMinutesToSend.ValueChanged
+    Private Sub nudMinutesToSend_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nudMinutesToSend.ValueChanged
         If dgReminders.CurrentRow Is Nothing Then Exit Sub
         dgReminders.CurrentRow.Cells("Increment_in_Minutes").Value = nudMinutesToSend.Value
     End Sub

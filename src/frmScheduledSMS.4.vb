@@ -137,7 +137,7 @@ Partial Public Class frmScheduledSMS
     ''' Wired to Click, not CheckedChanged, so clicking the already-selected period still refreshes
     ''' the reminder grid.
     ''' </summary>
-    Private Sub rdoAll_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles rdoYear.Click, rdoMonth.Click, rdoWeek.Click, rdoToday.Click, rdoAll.Click
+    Private Sub rdoPeriod_Click(sender As System.Object, e As System.EventArgs) Handles rdoYear.Click, rdoMonth.Click, rdoWeek.Click, rdoToday.Click, rdoAll.Click
         Refresh_dgReminder()
     End Sub
 

@@ -63,7 +63,7 @@ Public Class ScheduledSMSFormTests
             {form.rdoToday, 1}, {form.rdoWeek, 2}, {form.rdoMonth, 3}, {form.rdoYear, 4}, {form.rdoAll, 5}}
         For Each pair In expected
             pair.Key.Checked = True
-            Raise(form, "rdoAll_CheckedChanged")
+            Raise(form, "rdoPeriod_Click")
             Assert.Equal(pair.Value, form.dgReminders.Rows.Count)
         Next
         AddReminder(1, "+639171234567", "MESSAGE", "later", Now.AddHours(1), 10)

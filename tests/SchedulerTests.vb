@@ -24,7 +24,7 @@ Public Class SchedulerTests
                                             Assert.Equal("Messages:pay day", dialog.txtName.Text)
                                             dialog.dtpStart.Value = start
                                             fill(dialog)
-                                            If ok Then Raise(dialog, "btnOk_Click") Else Raise(dialog, "Button2_Click")
+                                            If ok Then Raise(dialog, "btnOk_Click") Else Raise(dialog, "btnCancel_Click")
                                             Return DialogResult.Cancel
                                         End Function)
             Raise(form, "btnScheduler_Click")
