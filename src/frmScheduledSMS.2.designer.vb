@@ -13,7 +13,7 @@ Partial Class frmScheduledSMS
     Friend WithEvents nudMinutesToSend As System.Windows.Forms.NumericUpDown
     Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
     Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
-    Friend WithEvents dg As System.Windows.Forms.DataGridView
+    Friend WithEvents dgUser As System.Windows.Forms.DataGridView
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents txtPhoneNumberToAdd As System.Windows.Forms.TextBox
     Friend WithEvents txtMessage As System.Windows.Forms.TextBox

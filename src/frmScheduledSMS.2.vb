@@ -98,7 +98,7 @@ Partial Public Class frmScheduledSMS
         ' The filter is applied only when the box has text, so an empty box lists every user.
         If txtUserFilter.Text.Length > 0 Then strSQL &= " WHERE UserName LIKE '%" & txtUserFilter.Text.Replace("'", "''") & "%' "
 
-        dg.DataSource = qFunctions.getDataGridRows(strSQL, My.Settings.ConnectionStringLocalDB)
+        dgUser.DataSource = qFunctions.getDataGridRows(strSQL, My.Settings.ConnectionStringLocalDB)
     End Sub
 
 
@@ -123,11 +123,11 @@ Partial Public Class frmScheduledSMS
         End Select
     End Sub
 
-    Private Sub dg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dg.Click
-        If dg.CurrentRow Is Nothing Then Exit Sub
-        txtPhoneNumberToAdd.Text = dg.CurrentRow.Cells("PhoneNumber").Value
-        txtUserToAdd.Text = dg.CurrentRow.Cells("UserName").Value
-        txtUserIDToAdd.Text = dg.CurrentRow.Cells("ID").Value
+    Private Sub dgUser_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dgUser.Click
+        If dgUser.CurrentRow Is Nothing Then Exit Sub
+        txtPhoneNumberToAdd.Text = dgUser.CurrentRow.Cells("PhoneNumber").Value
+        txtUserToAdd.Text = dgUser.CurrentRow.Cells("UserName").Value
+        txtUserIDToAdd.Text = dgUser.CurrentRow.Cells("ID").Value
     End Sub
 
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click

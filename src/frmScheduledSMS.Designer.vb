@@ -93,7 +93,7 @@ Partial Class frmScheduledSMS
         Me.SplitContainer1 = New System.Windows.Forms.SplitContainer()
         Me.btnRefreshdgUser = New System.Windows.Forms.Button()
         Me.txtUserFilter = New System.Windows.Forms.TextBox()
-        Me.dg = New System.Windows.Forms.DataGridView()
+        Me.dgUser = New System.Windows.Forms.DataGridView()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
         Me.rdoTypeCommand = New System.Windows.Forms.RadioButton()
@@ -178,7 +178,7 @@ Partial Class frmScheduledSMS
         Me.SplitContainer1.Panel1.SuspendLayout()
         Me.SplitContainer1.Panel2.SuspendLayout()
         Me.SplitContainer1.SuspendLayout()
-        CType(Me.dg, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.dgUser, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.Panel1.SuspendLayout()
         Me.GroupBox1.SuspendLayout()
         Me.FlowLayoutPanel1.SuspendLayout()
@@ -1107,7 +1107,7 @@ Partial Class frmScheduledSMS
         '
         Me.SplitContainer1.Panel1.Controls.Add(Me.btnRefreshdgUser)
         Me.SplitContainer1.Panel1.Controls.Add(Me.txtUserFilter)
-        Me.SplitContainer1.Panel1.Controls.Add(Me.dg)
+        Me.SplitContainer1.Panel1.Controls.Add(Me.dgUser)
         '
         'SplitContainer1.Panel2
         '
@@ -1133,10 +1133,10 @@ Partial Class frmScheduledSMS
         Me.txtUserFilter.Size = New System.Drawing.Size(120, 20)
         Me.txtUserFilter.TabIndex = 14
         '
-        'dg
+        'dgUser
         '
-        Me.dg.AllowUserToAddRows = False
-        Me.dg.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+        Me.dgUser.AllowUserToAddRows = False
+        Me.dgUser.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
                     Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         DataGridViewCellStyle4.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -1146,8 +1146,8 @@ Partial Class frmScheduledSMS
         DataGridViewCellStyle4.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle4.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
-        Me.dg.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle4
-        Me.dg.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.dgUser.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle4
+        Me.dgUser.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         DataGridViewCellStyle5.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle5.BackColor = System.Drawing.SystemColors.Window
         DataGridViewCellStyle5.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -1155,9 +1155,9 @@ Partial Class frmScheduledSMS
         DataGridViewCellStyle5.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle5.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle5.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
-        Me.dg.DefaultCellStyle = DataGridViewCellStyle5
-        Me.dg.Location = New System.Drawing.Point(14, 30)
-        Me.dg.Name = "dg"
+        Me.dgUser.DefaultCellStyle = DataGridViewCellStyle5
+        Me.dgUser.Location = New System.Drawing.Point(14, 30)
+        Me.dgUser.Name = "dgUser"
         DataGridViewCellStyle6.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle6.BackColor = System.Drawing.SystemColors.Control
         DataGridViewCellStyle6.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -1165,11 +1165,11 @@ Partial Class frmScheduledSMS
         DataGridViewCellStyle6.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle6.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle6.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
-        Me.dg.RowHeadersDefaultCellStyle = DataGridViewCellStyle6
-        Me.dg.RowHeadersVisible = False
-        Me.dg.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
-        Me.dg.Size = New System.Drawing.Size(659, 160)
-        Me.dg.TabIndex = 13
+        Me.dgUser.RowHeadersDefaultCellStyle = DataGridViewCellStyle6
+        Me.dgUser.RowHeadersVisible = False
+        Me.dgUser.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
+        Me.dgUser.Size = New System.Drawing.Size(659, 160)
+        Me.dgUser.TabIndex = 13
         '
         'Panel1
         '
@@ -1813,7 +1813,7 @@ Partial Class frmScheduledSMS
         Me.SplitContainer1.Panel2.ResumeLayout(False)
         CType(Me.SplitContainer1, System.ComponentModel.ISupportInitialize).EndInit()
         Me.SplitContainer1.ResumeLayout(False)
-        CType(Me.dg, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.dgUser, System.ComponentModel.ISupportInitialize).EndInit()
         Me.Panel1.ResumeLayout(False)
         Me.Panel1.PerformLayout()
         Me.GroupBox1.ResumeLayout(False)

@@ -133,15 +133,15 @@ Public Class ScheduledSMSFormTests
         Dim form As frmScheduledSMS = OpenReminders()
         form.TabControl1.SelectedIndex = 1
         Raise(form, "TabControl1_Click")
-        Dim detected = form.dg.Rows.Cast(Of DataGridViewRow).ToDictionary(Function(r) CStr(r.Cells("UserName").Value), Function(r) r.Cells("Detected").Value)
+        Dim detected = form.dgUser.Rows.Cast(Of DataGridViewRow).ToDictionary(Function(r) CStr(r.Cells("UserName").Value), Function(r) r.Cells("Detected").Value)
         Assert.Equal("Globe", detected("ABCTaxi"))
         Assert.Equal("Smart", detected("MetroCabs"))
         Assert.IsType(Of DBNull)(detected("JuanDelaCruz"))
 
         form.txtUserFilter.Text = "metro"
-        Assert.Equal(1, form.dg.Rows.Count)
-        form.dg.CurrentCell = form.dg.Rows(0).Cells(0)
-        Raise(form, "dg_Click")
+        Assert.Equal(1, form.dgUser.Rows.Count)
+        form.dgUser.CurrentCell = form.dgUser.Rows(0).Cells(0)
+        Raise(form, "dgUser_Click")
         Assert.Equal("+639281234567", form.txtPhoneNumberToAdd.Text)
         Assert.Equal("MetroCabs", form.txtUserToAdd.Text)
         Assert.Equal("2", form.txtUserIDToAdd.Text)
