@@ -123,31 +123,31 @@ Partial Public Class frmScheduledSMS
                             Exit Sub
 
                         End If
-                        Dim intStartHour As String
+                        Dim strStartHour As String
                         ' Now.Hour is 0 to 23, so the start hour is 1 to 24. The current hour is
                         ' never chosen, so an hourly schedule always moves to a later hour.
                         If Now.Hour + 1 > 24 Then
-                            intStartHour = "1"
+                            strStartHour = "1"
                         Else
 
-                            intStartHour = (Now.Hour + 1).ToString()
+                            strStartHour = (Now.Hour + 1).ToString()
                         End If
 
                         ' CoveredHours is matched as ",h," so the stored list needs a comma before
                         ' and after every hour, for example ",8,13,17,". An hour at either end
                         ' without the outer comma is never found.
-                        If row.Cells("CoveredHours").Value.ToString.Contains("," & intStartHour & ",") Then
+                        If row.Cells("CoveredHours").Value.ToString.Contains("," & strStartHour & ",") Then
                             ' SendMinute is padded to two digits, so 5 becomes "05". The hour is
                             ' not padded. The hours are added to the date, so hour 24 at 23:xx is
                             ' midnight, 0 o'clock of the next day.
-                            row.Cells("NextRunTime").Value = DateAdd(DateInterval.Hour, CInt(intStartHour), Today).ToString("yyyy-MM-dd H") & ":" & Strings.Right("0" & row.Cells("SendMinute").Value.ToString, 2)
+                            row.Cells("NextRunTime").Value = DateAdd(DateInterval.Hour, CInt(strStartHour), Today).ToString("yyyy-MM-dd H") & ":" & Strings.Right("0" & row.Cells("SendMinute").Value.ToString, 2)
                         Else
                             ' When no covered hour matches, this loop ends with intCtr at 25. So
                             ' the test below sends a schedule to the next day both when nothing
                             ' matches and when 24 is the match. Example: at 14:20 with ",8,13,17,"
                             ' and SendMinute 5, 15 and 16 miss, 17 matches, and NextRunTime
                             ' becomes today's date plus " 17:05".
-                            For intCtr = intStartHour To 24
+                            For intCtr = strStartHour To 24
                                 If row.Cells("CoveredHours").Value.ToString.Contains("," & intCtr.ToString & ",") Then
                                     Exit For
                                 End If
@@ -248,7 +248,7 @@ Partial Public Class frmScheduledSMS
         End Try
     End Sub
     Public Shared Function DeadSignal(ByVal _strOwner As String, ByVal _strModel As String, ByVal _intHoursDead As Integer, ByVal _strReturnType As String)
-        Dim strPlateNumber As String = ""
+        Dim strWhereSQL As String = ""
         Dim strSQL As String
         Dim strResult As String
         Dim oCount
@@ -257,21 +257,21 @@ Partial Public Class frmScheduledSMS
         strSQL = " SELECT COUNT(*) FROM CARS A "
 
 
-        strPlateNumber += "  INNER JOIN GPSUSER B ON A.OWNERCODE = B.ID"
-        strPlateNumber += "  WHERE DATEDIFF(HOUR,LASTKNOWNLATLONDATE,GETDATE()) >" & _intHoursDead.ToString
+        strWhereSQL += "  INNER JOIN GPSUSER B ON A.OWNERCODE = B.ID"
+        strWhereSQL += "  WHERE DATEDIFF(HOUR,LASTKNOWNLATLONDATE,GETDATE()) >" & _intHoursDead.ToString
         ' Single quotes are doubled because owner and model are placed directly into the SQL text.
-        strPlateNumber += "  AND USERNAME = '" & Replace(_strOwner, "'", "''") & "'"
-        strPlateNumber += "  AND MODEL = '" & Replace(_strModel, "'", "''") & "'"
-        strPlateNumber += "  AND SWITCH > 0 "
+        strWhereSQL += "  AND USERNAME = '" & Replace(_strOwner, "'", "''") & "'"
+        strWhereSQL += "  AND MODEL = '" & Replace(_strModel, "'", "''") & "'"
+        strWhereSQL += "  AND SWITCH > 0 "
 
         strResult = ""
         ' The count query and the plate query share this same WHERE clause, so the count prefix
         ' matches the list.
-        strSQL += strPlateNumber
+        strSQL += strWhereSQL
         oCount = qFunctions.GetScalar(strSQL, My.Settings.ConnectionString)
         ' No dead cars returns "", which the caller treats as "not send".
         If oCount = 0 Then Return ""
-        HeaderSQL += strPlateNumber
+        HeaderSQL += strWhereSQL
         Try
 
 
@@ -317,12 +317,12 @@ Partial Public Class frmScheduledSMS
         Dim oAll As Integer
 
         Dim dtToday As String = Now.ToString("yyyy-MM-dd")
-        Dim intRadiusInKM As String
-        intRadiusInKM = "1"
+        Dim strRadiusInKM As String
+        strRadiusInKM = "1"
         strSQL = "  SELECT  COUNT(*) FROM ( "
 
         ' The distance is in km (miles times 1.60934), and a car counts as in the garage within
-        ' intRadiusInKM, which is 1.
+        ' strRadiusInKM, which is 1.
         strSQL += "   SELECT  1.60934 * ( 3956 * 2 *  "
         strSQL += "  SIN(SQRT( POWER(SIN(( GarageLatitude  - abs(LastknownLatitude)) * pi()/180 / 2),  2) + COS( GarageLatitude * pi()/180 )  "
         strSQL += "  * COS(abs(LastknownLatitude) *  pi()/180) * POWER(SIN(( GarageLongitude - LastknownLongitude) *  pi()/180 / 2), 2) ))  )"
@@ -333,7 +333,7 @@ Partial Public Class frmScheduledSMS
         ' those seen today". Example: "at 3PM Monday inside Garage Fleet Count is 4 of 10".
         strSQL += "  WHERE TMP.LastKnownLatLonDate >= '" & dtToday & "' "
 
-        strSQL += "  AND  distance <=" & intRadiusInKM
+        strSQL += "  AND  distance <=" & strRadiusInKM
         strSQL += "  AND Model = '" & Replace(_strModel, "'", "''") & "'"
         strSQL += "  AND B.UserName = '" & Replace(_strOwner, "'", "''") & "'"
         oCount = qFunctions.GetScalar(strSQL, My.Settings.ConnectionString)
