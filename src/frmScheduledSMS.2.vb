@@ -236,54 +236,54 @@ Partial Public Class frmScheduledSMS
     ''' </summary>
     Private Sub fillCoveredHoursCheckboxes()
         For counter As Integer = 1 To 24
-            Select Case counter - 1
-                Case 0
-                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk1.Checked = True Else chk1.Checked = False
+            Select Case counter
                 Case 1
-                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk2.Checked = True Else chk2.Checked = False
+                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk1.Checked = True Else chk1.Checked = False
                 Case 2
-                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk3.Checked = True Else chk3.Checked = False
+                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk2.Checked = True Else chk2.Checked = False
                 Case 3
-                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk4.Checked = True Else chk4.Checked = False
+                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk3.Checked = True Else chk3.Checked = False
                 Case 4
-                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk5.Checked = True Else chk5.Checked = False
+                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk4.Checked = True Else chk4.Checked = False
                 Case 5
-                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk6.Checked = True Else chk6.Checked = False
+                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk5.Checked = True Else chk5.Checked = False
                 Case 6
-                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk7.Checked = True Else chk7.Checked = False
+                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk6.Checked = True Else chk6.Checked = False
                 Case 7
-                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk8.Checked = True Else chk8.Checked = False
+                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk7.Checked = True Else chk7.Checked = False
                 Case 8
-                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk9.Checked = True Else chk9.Checked = False
+                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk8.Checked = True Else chk8.Checked = False
                 Case 9
-                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk10.Checked = True Else chk10.Checked = False
+                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk9.Checked = True Else chk9.Checked = False
                 Case 10
-                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk11.Checked = True Else chk11.Checked = False
+                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk10.Checked = True Else chk10.Checked = False
                 Case 11
-                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk12.Checked = True Else chk12.Checked = False
+                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk11.Checked = True Else chk11.Checked = False
                 Case 12
-                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk13.Checked = True Else chk13.Checked = False
+                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk12.Checked = True Else chk12.Checked = False
                 Case 13
-                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk14.Checked = True Else chk14.Checked = False
+                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk13.Checked = True Else chk13.Checked = False
                 Case 14
-                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk15.Checked = True Else chk15.Checked = False
+                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk14.Checked = True Else chk14.Checked = False
                 Case 15
-                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk16.Checked = True Else chk16.Checked = False
+                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk15.Checked = True Else chk15.Checked = False
                 Case 16
-                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk17.Checked = True Else chk17.Checked = False
+                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk16.Checked = True Else chk16.Checked = False
                 Case 17
-                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk18.Checked = True Else chk18.Checked = False
+                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk17.Checked = True Else chk17.Checked = False
                 Case 18
-                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk19.Checked = True Else chk19.Checked = False
+                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk18.Checked = True Else chk18.Checked = False
                 Case 19
-                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk20.Checked = True Else chk20.Checked = False
+                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk19.Checked = True Else chk19.Checked = False
                 Case 20
-                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk21.Checked = True Else chk21.Checked = False
+                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk20.Checked = True Else chk20.Checked = False
                 Case 21
-                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk22.Checked = True Else chk22.Checked = False
+                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk21.Checked = True Else chk21.Checked = False
                 Case 22
-                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk23.Checked = True Else chk23.Checked = False
+                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk22.Checked = True Else chk22.Checked = False
                 Case 23
+                    If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk23.Checked = True Else chk23.Checked = False
+                Case 24
                     If dgReminders.CurrentRow.Cells("CoveredHours").Value.ToString.Contains("," & counter.ToString & ",") Then chk24.Checked = True Else chk24.Checked = False
             End Select
         Next
@@ -297,169 +297,169 @@ Partial Public Class frmScheduledSMS
         Dim strCoveredHours As String = ""
 
         For counter As Integer = 1 To 24
-            Select Case counter - 1
-                Case 0
+            Select Case counter
+                Case 1
                     If chk1.Checked Then
                         strCoveredHours &= "," & counter.ToString
                     Else
                         strCoveredHours = strCoveredHours.Replace("," & counter.ToString, "")
                     End If
 
-                Case 1
+                Case 2
                     If chk2.Checked Then
                         strCoveredHours &= "," & counter.ToString
                     Else
                         strCoveredHours = strCoveredHours.Replace("," & counter.ToString, "")
                     End If
 
-                Case 2
+                Case 3
                     If chk3.Checked Then
                         strCoveredHours &= "," & counter.ToString
                     Else
                         strCoveredHours = strCoveredHours.Replace("," & counter.ToString, "")
                     End If
 
-                Case 3
+                Case 4
                     If chk4.Checked Then
                         strCoveredHours &= "," & counter.ToString
                     Else
                         strCoveredHours = strCoveredHours.Replace("," & counter.ToString, "")
                     End If
 
-                Case 4
+                Case 5
                     If chk5.Checked Then
                         strCoveredHours &= "," & counter.ToString
                     Else
                         strCoveredHours = strCoveredHours.Replace("," & counter.ToString, "")
                     End If
 
-                Case 5
+                Case 6
                     If chk6.Checked Then
                         strCoveredHours &= "," & counter.ToString
                     Else
                         strCoveredHours = strCoveredHours.Replace("," & counter.ToString, "")
                     End If
 
-                Case 6
+                Case 7
                     If chk7.Checked Then
                         strCoveredHours &= "," & counter.ToString
                     Else
                         strCoveredHours = strCoveredHours.Replace("," & counter.ToString, "")
                     End If
 
-                Case 7
+                Case 8
                     If chk8.Checked Then
                         strCoveredHours &= "," & counter.ToString
                     Else
                         strCoveredHours = strCoveredHours.Replace("," & counter.ToString, "")
                     End If
 
-                Case 8
+                Case 9
                     If chk9.Checked Then
                         strCoveredHours &= "," & counter.ToString
                     Else
                         strCoveredHours = strCoveredHours.Replace("," & counter.ToString, "")
                     End If
 
-                Case 9
+                Case 10
                     If chk10.Checked Then
                         strCoveredHours &= "," & counter.ToString
                     Else
                         strCoveredHours = strCoveredHours.Replace("," & counter.ToString, "")
                     End If
 
-                Case 10
+                Case 11
                     If chk11.Checked Then
                         strCoveredHours &= "," & counter.ToString
                     Else
                         strCoveredHours = strCoveredHours.Replace("," & counter.ToString, "")
                     End If
 
-                Case 11
+                Case 12
                     If chk12.Checked Then
                         strCoveredHours &= "," & counter.ToString
                     Else
                         strCoveredHours = strCoveredHours.Replace("," & counter.ToString, "")
                     End If
 
-                Case 12
+                Case 13
                     If chk13.Checked Then
                         strCoveredHours &= "," & counter.ToString
                     Else
                         strCoveredHours = strCoveredHours.Replace("," & counter.ToString, "")
                     End If
 
-                Case 13
+                Case 14
                     If chk14.Checked Then
                         strCoveredHours &= "," & counter.ToString
                     Else
                         strCoveredHours = strCoveredHours.Replace("," & counter.ToString, "")
                     End If
 
-                Case 14
+                Case 15
                     If chk15.Checked Then
                         strCoveredHours &= "," & counter.ToString
                     Else
                         strCoveredHours = strCoveredHours.Replace("," & counter.ToString, "")
                     End If
 
-                Case 15
+                Case 16
                     If chk16.Checked Then
                         strCoveredHours &= "," & counter.ToString
                     Else
                         strCoveredHours = strCoveredHours.Replace("," & counter.ToString, "")
                     End If
 
-                Case 16
+                Case 17
                     If chk17.Checked Then
                         strCoveredHours &= "," & counter.ToString
                     Else
                         strCoveredHours = strCoveredHours.Replace("," & counter.ToString, "")
                     End If
 
-                Case 17
+                Case 18
                     If chk18.Checked Then
                         strCoveredHours &= "," & counter.ToString
                     Else
                         strCoveredHours = strCoveredHours.Replace("," & counter.ToString, "")
                     End If
 
-                Case 18
+                Case 19
                     If chk19.Checked Then
                         strCoveredHours &= "," & counter.ToString
                     Else
                         strCoveredHours = strCoveredHours.Replace("," & counter.ToString, "")
                     End If
 
-                Case 19
+                Case 20
                     If chk20.Checked Then
                         strCoveredHours &= "," & counter.ToString
                     Else
                         strCoveredHours = strCoveredHours.Replace("," & counter.ToString, "")
                     End If
 
-                Case 20
+                Case 21
                     If chk21.Checked Then
                         strCoveredHours &= "," & counter.ToString
                     Else
                         strCoveredHours = strCoveredHours.Replace("," & counter.ToString, "")
                     End If
 
-                Case 21
+                Case 22
                     If chk22.Checked Then
                         strCoveredHours &= "," & counter.ToString
                     Else
                         strCoveredHours = strCoveredHours.Replace("," & counter.ToString, "")
                     End If
 
-                Case 22
+                Case 23
                     If chk23.Checked Then
                         strCoveredHours &= "," & counter.ToString
                     Else
                         strCoveredHours = strCoveredHours.Replace("," & counter.ToString, "")
                     End If
 
-                Case 23
+                Case 24
                     If chk24.Checked Then
                         strCoveredHours &= "," & counter.ToString
                     Else
