@@ -16,16 +16,11 @@ Partial Public Class frmScheduledSMS
         ' be written over another reminder.
         If dgReminders.CurrentRow.Cells("id").Value <> CInt(txtID.Text) Then Exit Sub
 
-        If dgReminders.CurrentRow Is Nothing Then Exit Sub
-
         If txtMessageCommandToSend.Text.Length = 0 Then
             MsgBox("Message is empty")
             Exit Sub
 
         End If
-
-
-        Dim t_CoveredHours = ConcatenateCoveredHours()
 
 
         Dim strExec As String
@@ -85,7 +80,7 @@ Partial Public Class frmScheduledSMS
         Try
             Dim intCtr As Integer
             ' The log box is cleared once its line count goes over the nudTextLogs limit.
-            If txtLogs.Text.ToString.Split(Environment.NewLine).Length > nudTextLogs.Value Then
+            If txtLogs.Text.Split(Environment.NewLine).Length > nudTextLogs.Value Then
                 txtLogs.Text = ""
             End If
             If dgReminders.CurrentRow Is Nothing Then Exit Sub
@@ -168,7 +163,7 @@ Partial Public Class frmScheduledSMS
 
                             Else
 
-                                row.Cells("NextRunTime").Value = (Now).ToString("yyyy-MM-dd ") & intCtr.ToString & ":" & Strings.Right("0" & row.Cells("SendMinute").Value.ToString, 2)
+                                row.Cells("NextRunTime").Value = Now.ToString("yyyy-MM-dd ") & intCtr.ToString & ":" & Strings.Right("0" & row.Cells("SendMinute").Value.ToString, 2)
                             End If
                         End If
                     Else
@@ -204,7 +199,7 @@ Partial Public Class frmScheduledSMS
                             ' hours". Too few tokens throws out of the loop, and a value that
                             ' contains a space is split.
                             Dim strSource As String() = Split(row.Cells("Command").Value, " ")
-                            Select Case strSource(0).ToString.ToUpper
+                            Select Case strSource(0).ToUpper
 
                                 Case "W"
 
@@ -227,11 +222,11 @@ Partial Public Class frmScheduledSMS
                             ' nothing and records "<CMD> not send". An unknown command leaves the
                             ' earlier MessageToSend in place, so that text is queued.
                             If row.Cells("MessageToSend").Value <> "" Then
-                                txtLogs.Text = txtLogs.Text & row.Cells("ID").Value.ToString & " " & row.Cells("UserName").Value.ToString & strSource(0).ToString.ToUpper & " Sent  " & Now.ToString("hh:mm") & Environment.NewLine
+                                txtLogs.Text = txtLogs.Text & row.Cells("ID").Value.ToString & " " & row.Cells("UserName").Value.ToString & strSource(0).ToUpper & " Sent  " & Now.ToString("hh:mm") & Environment.NewLine
                                 Me.SaveToMessagesTable(row.Cells("PhoneNumber").Value, row.Cells("MessageToSend").Value, row.Cells("SenderModem").Value, row.Cells("Phone_Network").Value)
 
                             Else
-                                row.Cells("MessageToSend").Value = strSource(0).ToString.ToUpper & " not send "
+                                row.Cells("MessageToSend").Value = strSource(0).ToUpper & " not send "
                             End If
                             s = row.Cells("UserName").Value + "|" + row.Cells("PhoneNumber").Value
                             s = s & "| " & Now.ToLongTimeString

@@ -160,7 +160,6 @@ Partial Public Class frmScheduledSMS
         Dim stSQL As String
         Dim stStaticSQL As String = ""
         Try
-            stSQL = "DROP TABLE Cars "
             ' OBJECT_ID lets the drop run safely on the first copy, when no local table exists
             ' yet.
             stSQL = "  IF OBJECT_ID('dbo.Cars', 'U') IS NOT NULL"

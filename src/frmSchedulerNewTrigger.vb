@@ -758,7 +758,7 @@ Public Class frmSchedulerNewTrigger
         For intWeekDayLooper = 0 To clbWeekDays.Items.Count - 1
             ' List index 1 to 7 is Monday to Sunday, which matches the stored weekday codes. Index
             ' 0 is the select-all entry.
-            If _strWeekday.Contains((intWeekDayLooper).ToString) Then clbWeekDays.SetItemChecked(intWeekDayLooper, True)
+            If _strWeekday.Contains(intWeekDayLooper.ToString) Then clbWeekDays.SetItemChecked(intWeekDayLooper, True)
         Next
         clbWeekDays_SelectedValueChanged(Nothing, Nothing)
 
